@@ -1,0 +1,5 @@
+Partial Public Class Config
+    Inherits System.Windows.Forms.Form
+
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class MiveViaMain
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class MiveViaMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label_Relay14 As System.Windows.Forms.Label
+    Friend WithEvents Sensor7 As System.Windows.Forms.CheckBox
+    Friend WithEvents Sensor6 As System.Windows.Forms.CheckBox
+    Friend WithEvents Sensor7_Label As System.Windows.Forms.Label
+    Friend WithEvents Sensor6_Label As System.Windows.Forms.Label
+    Friend WithEvents Button_PowerOnOff As System.Windows.Forms.Button
+    Friend WithEvents ProgressBar_GoToBadWeatherCounter As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label_sqmVal As System.Windows.Forms.Label
+    Friend WithEvents Label_DewPoint As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DomeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SyncWithScopeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CCWToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CWToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GoToToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HomeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ParkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DomeStopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShutterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShutterOnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShutterOffToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ShutterStopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuOnOffAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConfigToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MiveViaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabPage_Script As System.Windows.Forms.TabPage
+    Friend WithEvents Button_Script_Run As System.Windows.Forms.Button
+    Friend WithEvents Button_ScriptClear As System.Windows.Forms.Button
+    Friend WithEvents ScriptName As System.Windows.Forms.ComboBox
+    Friend WithEvents CurrentScriptName As System.Windows.Forms.Label
+    Friend WithEvents ScriptRichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents ButtonScript_Save As System.Windows.Forms.Button
+    Friend WithEvents ComboBoxScript_Parameter2 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxScript_Parameter1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox_Script_Command As System.Windows.Forms.ComboBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+End Class
