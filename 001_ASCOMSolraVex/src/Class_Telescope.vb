@@ -746,9 +746,9 @@ Public Class Class_Telescope
     End Function
     ''' <summary>
     ''' Always returns 0. Its effect is to replace the settings-derived site values with the
-    ''' driver's.
+    ''' driver's. Setting it (any value) writes the site of the settings into the telescope.
     ''' </summary>
-    Public ReadOnly Property Site_Lat_Long_Elevation(ByVal ScType As String) As Object
+    Public Property Site_Lat_Long_Elevation(ByVal ScType As String) As Object
         Get
             Site_Lat_Long_Elevation = 0
 
@@ -756,6 +756,12 @@ Public Class Class_Telescope
             Local_Site_Long = O_Telescope.Site_Longitude
             Local_Site_Elevation = O_Telescope.Site_Elevation
         End Get
+        Set(ByVal value As Object)
+            Local_Site_Lat = Get_Site_Latitude_From_Settings()
+            Local_Site_Long = Get_Site_Longitude_From_Settings()
+            Local_Site_Elevation = Get_Site_Elevation_From_Settings()
+            O_Telescope.Site_Info_Set(Local_Site_Elevation, Local_Site_Long, Local_Site_Lat)
+        End Set
     End Property
     Public ReadOnly Property HourAngle_Txt()
         Get

@@ -19,6 +19,8 @@ Partial Public Class Config
             Exit Sub
         End If
 
+        Validate_Limits()
+
         If myDome.card IsNot Nothing Then
             ' These values reach the card even when the save prompt below is cancelled. Only the
             ' saved settings depend on the user's answer.

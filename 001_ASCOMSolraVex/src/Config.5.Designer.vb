@@ -237,7 +237,7 @@ Partial Class Config
         'Def_telescopeWakeUpPause
         '
         Me.Def_telescopeWakeUpPause.Location = New System.Drawing.Point(136, 40)
-        Me.Def_telescopeWakeUpPause.Name = "Def_telescopeWakeUpPause"
+        Me.Def_telescopeWakeUpPause.Name = "Def_TelescopeWakeUpPause"
         Me.Def_telescopeWakeUpPause.Size = New System.Drawing.Size(50, 20)
         Me.Def_telescopeWakeUpPause.TabIndex = 23
         Me.Def_telescopeWakeUpPause.Text = "2"
@@ -863,7 +863,7 @@ Partial Class Config
         Me.def_thermometers_name_2.FormattingEnabled = True
         Me.def_thermometers_name_2.Items.AddRange(New Object() {"Card Temp. In", "Card Temp. Out", "Card Temp. Hum.", "Temp. CloudSensor", "Weather Temp. In", "Weather Temp. Out"})
         Me.def_thermometers_name_2.Location = New System.Drawing.Point(270, 43)
-        Me.def_thermometers_name_2.Name = "def_thermometers_name_2"
+        Me.def_thermometers_name_2.Name = "Def_Thermometers_Name_2"
         Me.def_thermometers_name_2.Size = New System.Drawing.Size(122, 21)
         Me.def_thermometers_name_2.TabIndex = 92
         Me.def_thermometers_name_2.Text = "Card Temp. Out"
@@ -874,7 +874,7 @@ Partial Class Config
         Me.def_thermometers_name_1.FormattingEnabled = True
         Me.def_thermometers_name_1.Items.AddRange(New Object() {"Card Temp. In", "Card Temp. Out", "Card Temp. Hum.", "Temp. CloudSensor", "Weather Temp. In", "Weather Temp. Out"})
         Me.def_thermometers_name_1.Location = New System.Drawing.Point(270, 16)
-        Me.def_thermometers_name_1.Name = "def_thermometers_name_1"
+        Me.def_thermometers_name_1.Name = "Def_Thermometers_Name_1"
         Me.def_thermometers_name_1.Size = New System.Drawing.Size(122, 21)
         Me.def_thermometers_name_1.TabIndex = 92
         Me.def_thermometers_name_1.Text = "Card Temp. In"

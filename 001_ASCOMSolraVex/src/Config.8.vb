@@ -13,7 +13,7 @@ Partial Public Class Config
     Inherits System.Windows.Forms.Form
 
 
-    Private zn_DefUpdated As Boolean = False
+    Public zn_DefUpdated As Boolean = False
     Private st_emergency_exit As Boolean = False
 
 #Region "Default Buttons"
@@ -466,7 +466,7 @@ Partial Public Class Config
             End If
             ' This fills the Site_ properties that are read below. The telescope type comes
             ' from the saved settings, not from the form.
-            myDome.Global_Telescope.get_Site_Lat_Long_Elevation(My.Settings.Def_Telescope_Type)
+            Dim Site As Object = myDome.Global_Telescope.Site_Lat_Long_Elevation(My.Settings.Def_Telescope_Type)
 
             Dim lat As String
             Dim longit As String
@@ -526,7 +526,7 @@ Partial Public Class Config
             ' telescope is written. Only the telescope type and 0 are passed as arguments.
             SaveSettings()
 
-            myDome.Global_Telescope.set_Site_Lat_Long_Elevation(My.Settings.Def_Telescope_Type, 0)
+            myDome.Global_Telescope.Site_Lat_Long_Elevation(My.Settings.Def_Telescope_Type) = 0
 
             myDome.Global_Telescope = Nothing
         Catch ex As Exception
@@ -586,11 +586,11 @@ Partial Public Class Config
         Def_Temp_In_Hist.Text = "1"
         Def_Temp_Out_Hist.Text = "1"
 
-        myDome.card.set_OutputName(CardIo.TOutRole.Rel2, "Heat DM")
-        myDome.card.set_OutputName(CardIo.TOutRole.Shutter_2_Close, "Heat SM")
+        myDome.card.OutputName(CardIo.TOutRole.Rel2) = "Heat DM"
+        myDome.card.OutputName(CardIo.TOutRole.Shutter_2_Close) = "Heat SM"
 
-        Def_Relays_Name_10.Text = myDome.card.get_OutputName(CardIo.TOutRole.Rel2)
-        Def_Relays_Name_14.Text = myDome.card.get_OutputName(CardIo.TOutRole.Shutter_2_Close)
+        Def_Relays_Name_10.Text = myDome.card.OutputName(CardIo.TOutRole.Rel2)
+        Def_Relays_Name_14.Text = myDome.card.OutputName(CardIo.TOutRole.Shutter_2_Close)
 
         ' Labels are refreshed after the card's output names have changed.
         myDome.SetLabelsName()
@@ -614,13 +614,13 @@ Partial Public Class Config
         Def_Temp_In_Hist.Text = "1"
         Def_Temp_Out_Hist.Text = "1"
 
-        myDome.card.set_OutputName(CardIo.TOutRole.Rel2, "Heat DM")
-        myDome.card.set_OutputName(CardIo.TOutRole.Shutter_2_Close, "Heat SM")
-        myDome.card.set_OutputName(CardIo.TOutRole.Shutter_2_Open, "Heat SB")
+        myDome.card.OutputName(CardIo.TOutRole.Rel2) = "Heat DM"
+        myDome.card.OutputName(CardIo.TOutRole.Shutter_2_Close) = "Heat SM"
+        myDome.card.OutputName(CardIo.TOutRole.Shutter_2_Open) = "Heat SB"
 
-        Def_Relays_Name_10.Text = myDome.card.get_OutputName(CardIo.TOutRole.Rel2)
-        Def_Relays_Name_14.Text = myDome.card.get_OutputName(CardIo.TOutRole.Shutter_2_Close)
-        Def_Relays_Name_13.Text = myDome.card.get_OutputName(CardIo.TOutRole.Shutter_2_Open)
+        Def_Relays_Name_10.Text = myDome.card.OutputName(CardIo.TOutRole.Rel2)
+        Def_Relays_Name_14.Text = myDome.card.OutputName(CardIo.TOutRole.Shutter_2_Close)
+        Def_Relays_Name_13.Text = myDome.card.OutputName(CardIo.TOutRole.Shutter_2_Open)
 
         myDome.SetLabelsName()
 

@@ -1905,8 +1905,8 @@ Module Dome_TopLevel_Command
                 If (ShutterSelector = 1) Then DomeAction_List_Add_Command(TAction.Shutter_1_Stop, 0, 0)
                 If (ShutterSelector = 2) Then DomeAction_List_Add_Command(TAction.Shutter_2_Stop, 0, 0)
             Case "GOTOALTITUDE"
-                If (ShutterSelector = 1) Then DomeAction_List_Add_Command(TAction.Shutter_1_GoToAlt, CStr(My_CDbl(parameter)), 0)
-                If (ShutterSelector = 2) Then DomeAction_List_Add_Command(TAction.Shutter_2_GoToAlt, CStr(My_CDbl(parameter)), 0)
+                If (ShutterSelector = 1) Then myDome.Shutter_1_GoTo_Angle = My_CDbl(parameter) : DomeAction_List_Add_Command(TAction.Shutter_1_GoToAlt, CStr(My_CDbl(parameter)), 0)
+                If (ShutterSelector = 2) Then myDome.Shutter_2_GoTo_Angle = My_CDbl(parameter) : DomeAction_List_Add_Command(TAction.Shutter_2_GoToAlt, CStr(My_CDbl(parameter)), 0)
             Case Else
         End Select
     End Sub
@@ -1936,8 +1936,9 @@ Module Dome_TopLevel_Command
         Telescope_Action.telescope_action_command = command
         Telescope_Action.ra = ra
         Telescope_Action.dec = dec
-        Telescope_Action.ra = alt
-        Telescope_Action.dec = az
+        Telescope_Action.alt = alt
+        Telescope_Action.az = az
+        Telescope_Action.mov_sync_type = My.Settings.Def_Telescope_Sync_Slave
         Telescope_Action.ScriptInfo = ScriptInfo
         myDome.Telescope_Action_List.Add(Telescope_Action)
 
@@ -3161,9 +3162,9 @@ Module Dome_TopLevel_Command
                 Card_Input_Enable = My.Settings.Def_CloseShutter_Automatically_Card_PCLink_Sensor_Enable
                 If (Card_Input_Enable = True) Then
                     If (Check_Timer(Timer_Lost_USB_Connection, Period_Value) = True) Then
-                        ' The connection counts as lost when the card is gone or CardError is
-                        ' 3001, 2 or 3.
-                        Card_State = ((myDome.card.CardExists = False) Or (myDome.CardError.ErrorNum = 3001) Or (myDome.CardError.ErrorNum = 2) Or (myDome.CardError.ErrorNum = 3))
+                        ' The connection counts as lost when the card is gone, DriverError is
+                        ' 3001 (set by DomeCardConnect_Top) or CardError is 2 or 3.
+                        Card_State = ((myDome.card.CardExists = False) Or (myDome.DriverError.ErrorNum = 3001) Or (myDome.CardError.ErrorNum = 2) Or (myDome.CardError.ErrorNum = 3))
                         If Card_State = True Then myDome.MiveViaMainForm.Label_Shutter_Emergency_Error.Text = myDome.DriverError.Error2Txt(d_error_num) & " | Period: " & Period_Value & " | Counter: " & Shutters_Event_Errors_Close_Shutter_Counter_Selector(d_error_num)
                         If (Card_Inputs_Bad_State_Counter(Card_Input_Enable, Card_State, MaxCounter_Value, Counter_Lost_USB_Connection) = True) Then
 

@@ -137,8 +137,8 @@ Partial Public Class MiveViaMain : Inherits System.Windows.Forms.Form
 
         If My.Settings.Def_Ftp_Server_HTML_Export_WeatherData Then
             HTML_Page_Text = HTML_Page_Text.Replace("@@Card_Dev_Point", Label_DewPoint.Text)
-            HTML_Page_Text = HTML_Page_Text.Replace("@@Weather_Wind_Speed", Label_HW_WindDirection.Text)
-            HTML_Page_Text = HTML_Page_Text.Replace("@@Weather_Wind_Dir", Label_HW_WindSpid.Text)
+            HTML_Page_Text = HTML_Page_Text.Replace("@@Weather_Wind_Speed", Label_HW_WindSpid.Text)
+            HTML_Page_Text = HTML_Page_Text.Replace("@@Weather_Wind_Dir", Label_HW_WindDirection.Text)
             HTML_Page_Text = HTML_Page_Text.Replace("@@Weather_Temp_In", Label_HW_Indor_Temp.Text)
             HTML_Page_Text = HTML_Page_Text.Replace("@@Weather_Temp_Out", Label_Hw_OutDor_Temp.Text)
             HTML_Page_Text = HTML_Page_Text.Replace("@@Weather_Hum_In", Label_HW_Indor_Hum.Text)

@@ -165,7 +165,7 @@ Partial Public Class MiveViaMain
         ' which ends the start-delay watch.
         If (myDome.card Is Nothing = False) AndAlso
             ((myDome.card.Shutter_1_Stop <> CheckState.Checked) And
-            ((myDome.card.Input(CardIo.TInpRole.Shutter_1_Close) = CheckState.Unchecked) And (myDome.card.Input(CardIo.TInpRole.Shutter_1_Open) = CheckState.Unchecked))) Then
+            ((myDome.card.Inp(CardIo.TInpRole.Shutter_1_Close) = CheckState.Unchecked) And (myDome.card.Inp(CardIo.TInpRole.Shutter_1_Open) = CheckState.Unchecked))) Then
 
             myDome.Check_Shutter_1_StartTime = False
         End If
@@ -200,7 +200,7 @@ Partial Public Class MiveViaMain
         End If
         If (myDome.card Is Nothing = False) AndAlso
             ((myDome.card.Shutter_2_Stop <> CheckState.Checked) And
-            ((myDome.card.Input(CardIo.TInpRole.Shutter_2_Close) = CheckState.Unchecked) And (myDome.card.Input(CardIo.TInpRole.Shutter_2_Open) = CheckState.Unchecked))) Then
+            ((myDome.card.Inp(CardIo.TInpRole.Shutter_2_Close) = CheckState.Unchecked) And (myDome.card.Inp(CardIo.TInpRole.Shutter_2_Open) = CheckState.Unchecked))) Then
 
             myDome.Check_Shutter_2_StartTime = False
         End If
@@ -465,7 +465,7 @@ Partial Public Class MiveViaMain
             If Not (myDome.card Is Nothing) Then
                 ' Green requires the computed at-home state and an unchecked AtHome input
                 ' together; any other combination shows maroon.
-                If (myDome.card.Input(CardIo.TInpRole.AtHome) = CheckState.Unchecked) And atHome Then
+                If (myDome.card.Inp(CardIo.TInpRole.AtHome) = CheckState.Unchecked) And atHome Then
                     Label_AtHome.ForeColor = Color.Green
                 Else
                     Label_AtHome.ForeColor = Color.Maroon

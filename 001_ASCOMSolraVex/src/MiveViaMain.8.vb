@@ -56,8 +56,8 @@ Partial Public Class MiveViaMain
             Detected_Card_Type = GetCardTypeFromSettings_Top()
         End If
 
-        ' cCardTypeNone means no card, so the driver runs the dome simulator.
-        If Detected_Card_Type = TCardTypes.cCardTypeNone Then
+        ' The simulator type means no card, so the driver runs the dome simulator.
+        If Detected_Card_Type = TCardTypes.stMiveViaUSBCard_Simulator Then
             MyMessageWindow("Driver works in Dome Simulator mode", 5, "Script Message")
         End If
 

@@ -240,9 +240,9 @@ Public Class Switch
             Case Dome_TopLevel_Command.Relays.CCD
                 My.Settings.Def_Relays_Name_06 = name
             Case Dome_TopLevel_Command.Relays.FAN
-                My.Settings.Def_Relays_Name_07 = name
-            Case Dome_TopLevel_Command.Relays.LIGHT
                 My.Settings.Def_Relays_Name_08 = name
+            Case Dome_TopLevel_Command.Relays.LIGHT
+                My.Settings.Def_Relays_Name_07 = name
             Case Dome_TopLevel_Command.Relays.REL_1
                 My.Settings.Def_Relays_Name_09 = name
             Case Dome_TopLevel_Command.Relays.REL_2

@@ -87,10 +87,12 @@ Public Class Weather
 
 #Region "Get Log files value"
 
-    Private Declare Function GetPrivateProfileStringA Lib "kernel32" _
+    Private Function GetPrivateProfileStringA _
      (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
      ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, _
      ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+        Return Kernel32.PrivateProfile.GetPrivateProfileStringA(lpApplicationName, lpKeyName, lpDefault, lpReturnedString, nSize, lpFileName)
+    End Function
 
     ''' <summary>
     ''' Returns "None" when the file, section or key is absent. The 256-character buffer caps a

@@ -407,7 +407,7 @@ Public Class Setup
     End Sub
 
     ''' <summary>
-    ''' TabPageIdx must be a valid page of "TabControl1" in the Config form, and ControlName must
+    ''' TabPageIdx must be a valid page of "ConfigTabs" in the Config form, and ControlName must
     ''' exist there. Otherwise the indexer or First() throws.
     ''' </summary>
     Private Sub SelectControlInConfigWindow(ByVal TabPageIdx As Integer, ByVal ControlName As String)
@@ -415,7 +415,7 @@ Public Class Setup
         Dim TabControl As New TabControl
         Dim NewControl As Control
         ' select Configwindow tab control
-        NewControl = ConfigWindow.Controls.Find("TabControl1", True).First()
+        NewControl = ConfigWindow.Controls.Find("ConfigTabs", True).First()
         TabControl = CType(NewControl, TabControl)
         ' select Configwindow tab page
         Dim NewTabPage As New TabPage
@@ -435,11 +435,11 @@ Public Class Setup
     End Sub
 
     Private Sub DomeRadius()
-        SelectControlInConfigWindow(0, "Def_DomeRadius")
+        SelectControlInConfigWindow(1, "Def_DomeRadius")
     End Sub
 
     Private Sub CardType()
-        SelectControlInConfigWindow(1, "Def_Card_Name")
+        SelectControlInConfigWindow(0, "Def_Card_Name")
     End Sub
 
     Private Sub CalibrateEncoder()
@@ -459,15 +459,15 @@ Public Class Setup
     End Sub
 
     Private Sub HomeSensorPositionSet()
-        SelectControlInConfigWindow(0, "Def_DomeHomePosition")
+        SelectControlInConfigWindow(1, "Def_DomeHomePosition")
     End Sub
 
     Private Sub SiteLocation()
-        SelectControlInConfigWindow(2, "Def_Site_Latitude_Degrees")
+        SelectControlInConfigWindow(3, "Def_Site_Latitude_Degrees")
     End Sub
 
     Private Sub XZYGem()
-        SelectControlInConfigWindow(0, "Def_Scope_X0")
+        SelectControlInConfigWindow(1, "Def_Scope_X0")
     End Sub
 
     Private Sub RestoreDefault()
@@ -478,7 +478,7 @@ Public Class Setup
             Case MsgBoxResult.Ok
                 ' The Config window is opened first, because the card type is read from that newly
                 ' created window.
-                SelectControlInConfigWindow(0, "Def_DomeHomePosition")
+                SelectControlInConfigWindow(1, "Def_DomeHomePosition")
                 Dim i As Integer = ConfigWindow.SelectedCardType
                 ConfigWindow.RestoreDefaultsSettings(i)
         End Select
@@ -486,11 +486,11 @@ Public Class Setup
     End Sub
 
     Private Sub SelectHomeSensor()
-        SelectControlInConfigWindow(1, "Def_Card_NegHomeSensor")
+        SelectControlInConfigWindow(0, "Def_Card_NegHomeSensor")
     End Sub
 
     Private Sub SelectShutterPower()
-        SelectControlInConfigWindow(1, "Def_Shutter_Powered_By_Cable")
+        SelectControlInConfigWindow(0, "Def_Shutter_Powered_By_Cable")
     End Sub
 
     Private Sub SaveConfigSettings()
@@ -501,11 +501,11 @@ Public Class Setup
     End Sub
 
     Private Sub NextSteps()
-        SelectControlInConfigWindow(2, "Def_SideOfPier_Use")
+        SelectControlInConfigWindow(3, "Def_SideOfPier_Use")
     End Sub
 
     Private Sub SideOfPier()
-        SelectControlInConfigWindow(2, "Def_SideOfPier_Use")
+        SelectControlInConfigWindow(3, "Def_SideOfPier_Use")
     End Sub
 
     Private Sub SelectTelescope()

@@ -1,0 +1,50 @@
+' Stand-in for the MiveVia USB dome card MiveViaUSB v2.0 f3.2 (TCardTypes.stMiveViaUSBCard_v201).
+' The card's wire protocol is not in the sources and the card is a device these machines lack, so
+' this class runs the simulated board of MiveViaCard_Simulator under this card's CardType and
+' CardName. It reports no firmware version ("0", a number no card type expects), so first-run
+' detection does not take it for a card that is there, and choosing this type shows the driver's
+' own "install new Card Firmware" message at start.
+Public Class MiveViaCard_v201
+    Inherits MiveViaCard_Simulator
+
+    Public Sub New()
+        m_CardType = TCardTypes.stMiveViaUSBCard_v201
+        m_CardName = CardType_To_Txt(m_CardType)
+    End Sub
+
+    Public Overrides ReadOnly Property CardVersionFirmware() As String
+        Get
+            Return "0"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property CardVersionFirmwareRotary() As String
+        Get
+            Return "0"
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Homing in the card: the dome turns CCW and stops on the home mark.
+    ''' </summary>
+    Public Sub FindHome()
+        Board_FindHome()
+    End Sub
+
+    ''' <summary>
+    ''' Calibration in the card: home, counters from 0, one counted turn back onto home.
+    ''' </summary>
+    Public Sub FullSystemCal()
+        Board_FullSystemCal()
+    End Sub
+
+    ''' <summary>
+    ''' True while the card asks for a calibration; FullSystemCal clears it.
+    ''' </summary>
+    Public ReadOnly Property IsFullSystemCalReq() As Boolean
+        Get
+            Return m_FullSystemCalReq
+        End Get
+    End Property
+
+End Class
