@@ -8,7 +8,9 @@ dotnet build tests/Tests.vbproj -c Release -nologo -v:q || exit 1
 export MONO_IOMAP=all
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SolraVex.Tests.dll -parallel none -noshadow 2>&1 | tee "$out"
+# The program keeps its settings and ASCOM profile under $HOME: the tests get a home of their own.
+export HOME=$(mktemp -d)
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SolraVex.Tests.dll -parallel none -noshadow "$@" 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
 line=$(grep -E "^=== TEST EXECUTION SUMMARY ===" -A3 "$out" | grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
 total=$(echo "$line" | sed -E 's/Total: ([0-9]+).*/\1/'); failed=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/')

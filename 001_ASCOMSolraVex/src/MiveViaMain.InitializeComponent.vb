@@ -1872,7 +1872,7 @@ Partial Class MiveViaMain
         Me.CheckBox_PowerFailure.AutoCheck = False
         Me.CheckBox_PowerFailure.Location = New System.Drawing.Point(6, 17)
         Me.CheckBox_PowerFailure.Name = "CheckBox_PowerFailure"
-        Me.CheckBox_PowerFailure.Size = New System.Drawing.Size(92, 17)
+        Me.CheckBox_PowerFailure.Size = New System.Drawing.Size(96, 17)
         Me.CheckBox_PowerFailure.TabIndex = 0
         Me.CheckBox_PowerFailure.Text = "Power Failure"
         Me.CheckBox_PowerFailure.UseVisualStyleBackColor = True
@@ -1880,11 +1880,11 @@ Partial Class MiveViaMain
         'CheckBox_RainSensor
         '
         Me.CheckBox_RainSensor.AutoCheck = False
-        Me.CheckBox_RainSensor.Location = New System.Drawing.Point(100, 17)
+        Me.CheckBox_RainSensor.Location = New System.Drawing.Point(104, 17)
         Me.CheckBox_RainSensor.Name = "CheckBox_RainSensor"
-        Me.CheckBox_RainSensor.Size = New System.Drawing.Size(78, 17)
+        Me.CheckBox_RainSensor.Size = New System.Drawing.Size(76, 17)
         Me.CheckBox_RainSensor.TabIndex = 1
-        Me.CheckBox_RainSensor.Text = "Rain Sensor"
+        Me.CheckBox_RainSensor.Text = "Rain"
         Me.CheckBox_RainSensor.UseVisualStyleBackColor = True
         '
         'PictureBox_Rain
@@ -1903,7 +1903,7 @@ Partial Class MiveViaMain
         Me.CheckBox_CloudSensor.AutoCheck = False
         Me.CheckBox_CloudSensor.Location = New System.Drawing.Point(6, 35)
         Me.CheckBox_CloudSensor.Name = "CheckBox_CloudSensor"
-        Me.CheckBox_CloudSensor.Size = New System.Drawing.Size(92, 17)
+        Me.CheckBox_CloudSensor.Size = New System.Drawing.Size(96, 17)
         Me.CheckBox_CloudSensor.TabIndex = 3
         Me.CheckBox_CloudSensor.Text = "Cloud Sensor"
         Me.CheckBox_CloudSensor.UseVisualStyleBackColor = True
@@ -1911,9 +1911,9 @@ Partial Class MiveViaMain
         'CheckBox_FreeInput
         '
         Me.CheckBox_FreeInput.AutoCheck = False
-        Me.CheckBox_FreeInput.Location = New System.Drawing.Point(100, 35)
+        Me.CheckBox_FreeInput.Location = New System.Drawing.Point(104, 35)
         Me.CheckBox_FreeInput.Name = "CheckBox_FreeInput"
-        Me.CheckBox_FreeInput.Size = New System.Drawing.Size(98, 17)
+        Me.CheckBox_FreeInput.Size = New System.Drawing.Size(96, 17)
         Me.CheckBox_FreeInput.TabIndex = 4
         Me.CheckBox_FreeInput.Text = "Free Input"
         Me.CheckBox_FreeInput.UseVisualStyleBackColor = True
@@ -1923,7 +1923,7 @@ Partial Class MiveViaMain
         Me.CheckBox_ObservSafe.AutoCheck = False
         Me.CheckBox_ObservSafe.Location = New System.Drawing.Point(6, 53)
         Me.CheckBox_ObservSafe.Name = "CheckBox_ObservSafe"
-        Me.CheckBox_ObservSafe.Size = New System.Drawing.Size(92, 17)
+        Me.CheckBox_ObservSafe.Size = New System.Drawing.Size(96, 17)
         Me.CheckBox_ObservSafe.TabIndex = 5
         Me.CheckBox_ObservSafe.Text = "Observ. Safe"
         Me.CheckBox_ObservSafe.UseVisualStyleBackColor = True
@@ -1931,11 +1931,11 @@ Partial Class MiveViaMain
         'CheckBox_ScopeAtHome
         '
         Me.CheckBox_ScopeAtHome.AutoCheck = False
-        Me.CheckBox_ScopeAtHome.Location = New System.Drawing.Point(100, 53)
+        Me.CheckBox_ScopeAtHome.Location = New System.Drawing.Point(104, 53)
         Me.CheckBox_ScopeAtHome.Name = "CheckBox_ScopeAtHome"
-        Me.CheckBox_ScopeAtHome.Size = New System.Drawing.Size(98, 17)
+        Me.CheckBox_ScopeAtHome.Size = New System.Drawing.Size(96, 17)
         Me.CheckBox_ScopeAtHome.TabIndex = 6
-        Me.CheckBox_ScopeAtHome.Text = "Scope At Home"
+        Me.CheckBox_ScopeAtHome.Text = "Scope Home"
         Me.CheckBox_ScopeAtHome.UseVisualStyleBackColor = True
         '
         'GroupBox7
