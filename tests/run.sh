@@ -10,6 +10,15 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 out=$(mktemp)
 # The program keeps its settings and ASCOM profile under $HOME: the tests get a home of their own.
 export HOME=$(mktemp -d)
+# FTP tests (tests/FtpTests.vb): the program always connects to port 21; start a server there on
+# 127.0.0.1 (user solravex, password solravex) unless one already listens, and stop it at the end.
+if ! (exec 3<>/dev/tcp/127.0.0.1/21) 2>/dev/null; then
+    mkdir -p "$HOME/ftp-root"
+    /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 21 -w -d "$HOME/ftp-root" -u solravex -P solravex >"$HOME/ftp.log" 2>&1 &
+    ftp_pid=$!
+    trap 'kill "$ftp_pid" 2>/dev/null' EXIT
+    for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/21) 2>/dev/null && break; sleep 0.1; done
+fi
 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SolraVex.Tests.dll -parallel none -noshadow "$@" 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
 line=$(grep -E "^=== TEST EXECUTION SUMMARY ===" -A3 "$out" | grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)

@@ -284,12 +284,13 @@ Partial Public Class Config
 
     ''' <summary>
     ''' Setting Text from code also fires this handler, so restoring defaults applies the 5
-    ''' minute interval at once when a weather object exists. An empty or non-numeric box makes
-    ''' CInt throw. The unsaved flag is set only when a weather object exists.
+    ''' minute interval at once when a weather object exists. Val takes the leading digits, as
+    ''' Mono shows the mask's prompt characters while the box is filled. The unsaved flag is set
+    ''' only when a weather object exists.
     ''' </summary>
     Private Sub Def_WeatherScanInterval_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Def_WeatherScanInterval.TextChanged
         If myDome.m_Weather IsNot Nothing Then
-            myDome.m_Weather.RefreshInterval = CInt(Def_WeatherScanInterval.Text)
+            myDome.m_Weather.RefreshInterval = CInt(Val(Def_WeatherScanInterval.Text))
             zn_DefUpdated = True                            'Setup need to save
         End If
     End Sub

@@ -145,7 +145,7 @@ Partial Public Class MiveViaMain
         If HTMLdir = "" Then
             HTMLdir = CurDir()
         End If
-        HTMLdir = HTMLdir + "\"
+        HTMLdir = HTMLdir + Path.DirectorySeparatorChar
 
         Dim file_name_status As String
         file_name_status = HTMLdir + "Dome_Status_Img.jpg"

@@ -7,6 +7,16 @@ Public Class Quick_Setup
     Inherits Config
 
     ''' <summary>
+    ''' Opened from the main window's Load right after the card connect, which leaves Mode at
+    ''' DomeConnect until the command worker's first tick resets it. The connect has finished, so
+    ''' Mode is reset here as that tick would, else Config_Load refuses to open.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        myDome.Mode = TAction.DomeDoNothing
+    End Sub
+
+    ''' <summary>
     ''' Runs after Config_Load, so the Quick Setup place (500 px right of the main window) wins
     ''' over the Config place.
     ''' </summary>

@@ -529,8 +529,8 @@ Public Class Weather
         If s_WeatherStatusReadInProgress Then
             Exit Function
         End If
-        s_WeatherStatusReadInProgress = True
         If My.Settings.Def_Weather_StationType = "None" Then Exit Function
+        s_WeatherStatusReadInProgress = True
 
         ' From here on, a failing statement is skipped and the next one runs. A broken file leaves
         ' earlier values in place, and the flag reset at the end still runs. Early exits above
@@ -1154,8 +1154,8 @@ Public Class Weather
         If s_CloudSensorStatusReadingInProgress = True Then
             Exit Function
         End If
-        s_CloudSensorStatusReadingInProgress = True
         If My.Settings.Def_Weather_CloudSensor_Type = "None" Then Exit Function
+        s_CloudSensorStatusReadingInProgress = True
 
         ' A failing statement is skipped; the mapping to the enum and the flag reset at the end
         ' still run.

@@ -232,7 +232,7 @@ Public Class Setup
             ' greyed.
             NewLabel.Enabled = ConfigLine.Done
             NewLabel.Name = "Label" & i
-            NewLabel.Size = New Size(350, 13)
+            NewLabel.Size = New Size(350, 14)
             NewLabel.Location = New Point(15, i * 18 + 10)
             Me.Controls.Add(NewLabel)
             i = i + 1
