@@ -5,6 +5,10 @@ set -uo pipefail
 root=$(cd "$(dirname "$0")/.." && pwd)
 cd "$root"
 dotnet build tests/Tests.vbproj -c Release -nologo -v:q || exit 1
+# The Notepad stand-in (Config's log viewers run notepad.exe, found on PATH; Mono needs its x bit).
+dotnet build stubs/Notepad/Notepad.vbproj -c Release -nologo -v:q || exit 1
+chmod +x stubs/Notepad/bin/Release/net48/notepad.exe
+export PATH="$root/stubs/Notepad/bin/Release/net48:$PATH"
 export MONO_IOMAP=all
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)

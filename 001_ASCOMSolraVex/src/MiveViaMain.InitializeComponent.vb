@@ -662,6 +662,7 @@ Partial Class MiveViaMain
         '
         'PictureBox_DomeImage
         '
+        Me.PictureBox_DomeImage.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox_DomeImage.Location = New System.Drawing.Point(3, 27)
         Me.PictureBox_DomeImage.Name = "PictureBox_DomeImage"
         Me.PictureBox_DomeImage.Size = New System.Drawing.Size(77, 67)
@@ -1082,6 +1083,7 @@ Partial Class MiveViaMain
         '
         'PictureBox_Radar
         '
+        Me.PictureBox_Radar.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox_Radar.Location = New System.Drawing.Point(3, 3)
         Me.PictureBox_Radar.Name = "PictureBox_Radar"
         Me.PictureBox_Radar.Size = New System.Drawing.Size(96, 96)
@@ -1100,6 +1102,7 @@ Partial Class MiveViaMain
         'PictureBox_SkyCondition_Small
         '
         Me.PictureBox_SkyCondition_Small.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.PictureBox_SkyCondition_Small.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox_SkyCondition_Small.Location = New System.Drawing.Point(104, 3)
         Me.PictureBox_SkyCondition_Small.Name = "PictureBox_SkyCondition_Small"
         Me.PictureBox_SkyCondition_Small.Size = New System.Drawing.Size(48, 48)
@@ -2254,6 +2257,7 @@ Partial Class MiveViaMain
         '
         'PictureBox_SkyCondition
         '
+        Me.PictureBox_SkyCondition.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox_SkyCondition.Location = New System.Drawing.Point(131, 3)
         Me.PictureBox_SkyCondition.Name = "PictureBox_SkyCondition"
         Me.PictureBox_SkyCondition.Size = New System.Drawing.Size(64, 64)
