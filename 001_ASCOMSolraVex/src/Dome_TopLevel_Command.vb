@@ -1938,7 +1938,6 @@ Module Dome_TopLevel_Command
         Telescope_Action.dec = dec
         Telescope_Action.alt = alt
         Telescope_Action.az = az
-        Telescope_Action.mov_sync_type = My.Settings.Def_Telescope_Sync_Slave
         Telescope_Action.ScriptInfo = ScriptInfo
         myDome.Telescope_Action_List.Add(Telescope_Action)
 
