@@ -77,7 +77,7 @@ Partial Public Class MiveViaMain
             CurrentDir = My.Computer.FileSystem.GetParentPath(CurrentDir)
             ' The snapshot is always written as CurrentSky.jpg in the parent of the current
             ' working directory.
-            Dim FileName As String = CurrentDir + "\CurrentSky.jpg"
+            Dim FileName As String = IO.Path.Combine(CurrentDir, "CurrentSky.jpg")
             Try
                 ' Image.FromFile keeps the file locked until the image is disposed, so the old
                 ' image is released before the delete below. On the first load the PictureBox has

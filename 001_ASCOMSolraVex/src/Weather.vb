@@ -363,7 +363,7 @@ Public Class Weather
         Dim L As Double = 440.8
         Dim GT As Double = 19.48
 
-        Dim TR As Double = (TN * Math.Log(A * Math.Exp(M * T / (U + TN)) * U) - L) / (GT - Math.Log(A * Math.Exp(M * T / (T + TN)) * U))
+        Dim TR As Double = (TN * Math.Log(A * Math.Exp(M * T / (T + TN)) * U) - L) / (GT - Math.Log(A * Math.Exp(M * T / (T + TN)) * U))
 
         Dew_Point = TR
 
@@ -551,7 +551,7 @@ Public Class Weather
             s_WindDirection = ReadINI("wind_direction", "deg", HeavyWeatherFile) & " °"
             s_PressureAbsolute = ReadINI("pressure_absolute", "hpa", HeavyWeatherFile) & " hpa"
             s_Rain_mm = ReadINI("rain_1h", "mm", HeavyWeatherFile) & " mm"
-            s_WindDirection_Value = My_CDbl(ReadINI("wind_direction", "deg", HeavyWeatherFile).Replace(".", ","))
+            s_WindDirection_Value = My_CDbl(ReadINI("wind_direction", "deg", HeavyWeatherFile))
             s_WindSpeed_Value = My_CDbl(ReadINI("wind_speed", "kmh", HeavyWeatherFile))
             s_Rain_mm_Value = My_CDbl(ReadINI("rain_1h", "mm", HeavyWeatherFile))
             s_WeatherStation_Temperature_Out_Value = My_CDbl(ReadINI("outdoor_temperature", "deg_C", HeavyWeatherFile))
@@ -574,7 +574,7 @@ Public Class Weather
             s_WindDirection = ReadINI("wind_direction", "deg", HeavyWeatherFile) & " °"
             s_PressureAbsolute = ReadINI("pressure_relative", "hpa", HeavyWeatherFile) & " hpa"
             s_Rain_mm = ReadINI("rain_1h", "mm", HeavyWeatherFile) & " mm"
-            s_WindDirection_Value = My_CDbl(ReadINI("wind_direction", "deg", HeavyWeatherFile).Replace(".", ","))
+            s_WindDirection_Value = My_CDbl(ReadINI("wind_direction", "deg", HeavyWeatherFile))
             s_WindSpeed_Value = My_CDbl(ReadINI("wind_speed", "kmh", HeavyWeatherFile))
             s_Rain_mm_Value = My_CDbl(ReadINI("rain_1h", "mm", HeavyWeatherFile))
             s_WeatherStation_Temperature_Out_Value = My_CDbl(ReadINI("outdoor_temperature", "deg_C", HeavyWeatherFile))
@@ -1034,12 +1034,13 @@ Public Class Weather
         Average_WindDirection()
         Average_WindSpeed()
 
-        ' Only the text "0" maps to Opened. Any other value becomes Closed, which
-        ' GetWeatherCondition treats as bad. That includes "Not Set", a status no branch set this
-        ' scan, and a value already translated on an earlier scan.
+        ' The text "0" maps to Opened, and an Opened already translated stays Opened; "Not Set"
+        ' (a station with no switch) stays as it is. Any other value becomes Closed, which
+        ' GetWeatherCondition treats as bad.
         Select Case s_Switch_Status
-            Case "0"
+            Case "0", "Opened"
                 s_Switch_Status = "Opened"
+            Case "Not Set"
             Case Else
                 s_Switch_Status = "Closed"
         End Select
