@@ -48,7 +48,12 @@ Public Class ProgramFixture
         myDome.MiveViaMainForm.Invoke(action)
     End Sub
 
+    ''' <summary>Closes the program as File > Exit does, so the run ends with no UI thread left.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        Dim MainForm As MiveViaMain = myDome.MiveViaMainForm
+        If MainForm Is Nothing Then Exit Sub
+        MainForm.BeginInvoke(New MethodInvoker(AddressOf MainForm.Close))
+        WaitFor(Function() myDome.MiveViaMainForm Is Nothing, 60)
     End Sub
 End Class
 

@@ -54,7 +54,7 @@ Public Class WeatherTests
     End Property
 
     Private Shared Function FindData() As String
-        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim d As String = Path.GetDirectoryName(GetType(WeatherTests).Assembly.Location)
         While d IsNot Nothing AndAlso Not Directory.Exists(Path.Combine(d, "WeatherData"))
             d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
         End While
