@@ -15,7 +15,8 @@ Public Class ProgramFixture
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(Folder, "Scripts"))
         Dim p As New ASCOM.Utilities.Profile With {.DeviceType = "Dome"}
-        p.Register("ASCOM.SolraVex.DomeLS", "SolraVex Local Server")
+        ' Every setting goes into the profile first, as the program's first run writes it.
+        myDome.Config_Read_Write_to_Registry(p, myDome.csDriverID, myDome.csDriverDescription, myDome.TReadWriteSelector.selSave)
         For Each kv In New Dictionary(Of String, String) From {
                 {"Def_Driver_First_Run", "False"}, {"Def_Card_Name", "Simulator"},
                 {"Def_Log_FileName", F("MiveViaUSBCard_Log.txt")}, {"Def_Log_FileName_ASCOM", F("MiveViaUSBCard_Log_ASCOM.txt")},
