@@ -23,7 +23,7 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/21) 2>/dev/null; then
     trap 'kill "$ftp_pid" 2>/dev/null' EXIT
     for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/21) 2>/dev/null && break; sleep 0.1; done
 fi
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SolraVex.Tests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$out"
+timeout 2700 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SolraVex.Tests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
 line=$(grep -E "^=== TEST EXECUTION SUMMARY ===" -A3 "$out" | grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
 total=$(echo "$line" | sed -E 's/Total: ([0-9]+).*/\1/'); failed=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/')

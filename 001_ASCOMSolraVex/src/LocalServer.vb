@@ -53,6 +53,16 @@ Namespace LocalServer.ASCOM.SolraVex
         ''' </summary>
         Friend Shared Sub StartServer()
             If myDome.MiveViaMainForm IsNot Nothing Then Exit Sub
+            ' A caller that runs a message loop itself (the setup wizard) gets the main window on
+            ' its own UI thread: Mono's Windows Forms does not run two UI threads in one process.
+            ' Show runs Load before it returns.
+            If Application.MessageLoop Then
+                Dim MainForm As New MiveViaMain
+                myDome.MiveViaMainForm = MainForm
+                AddHandler MainForm.FormClosed, Sub() If myDome.MiveViaMainForm Is MainForm Then myDome.MiveViaMainForm = Nothing
+                MainForm.Show()
+                Exit Sub
+            End If
             SyncLock m_StartLock
                 If myDome.MiveViaMainForm IsNot Nothing Then Exit Sub
                 Dim UI_Thread As New Thread(AddressOf RunMainForm)

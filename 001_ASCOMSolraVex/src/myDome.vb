@@ -843,6 +843,10 @@ Public Module myDome
                         Catch ex As Exception
                             ' A value that does not fit the setting's type leaves the setting.
                         End Try
+                    Else
+                        ' Kept, and assigned to itself: Mono saves a setting that was never
+                        ' assigned as an empty value.
+                        My.Settings(p.Name) = My.Settings(p.Name)
                     End If
                 Next
                 DomePositionComparePrecision = My.Settings.Def_Precision

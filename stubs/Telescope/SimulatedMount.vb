@@ -221,7 +221,7 @@ Namespace TelescopeSimulator
         End Property
 
         ''' <summary>
-        ''' Turning tracking on while parked is ignored (it stays off).
+        ''' Turning tracking on while parked or parking is ignored (it stays off).
         ''' </summary>
         Public Property Tracking() As Boolean
             Get
@@ -233,7 +233,7 @@ Namespace TelescopeSimulator
                 SyncLock m_Lock
                     CheckConnected()
                     Rebase()
-                    m_Tracking = value And Not m_AtPark
+                    m_Tracking = value And Not (m_AtPark Or m_SlewEndsParked)
                 End SyncLock
             End Set
         End Property
@@ -461,7 +461,10 @@ Namespace TelescopeSimulator
                 m_Ra = Norm24(Lst(m_SlewEnd) - m_SlewToHa)
                 m_Dec = m_SlewToDec
                 m_RefTime = m_SlewEnd
-                If m_SlewEndsParked Then m_AtPark = True
+                If m_SlewEndsParked Then
+                    m_AtPark = True
+                    m_Tracking = False
+                End If
                 m_SlewEndsParked = False
             End If
         End Sub
