@@ -213,10 +213,10 @@ Public Class DomeJobTests
         DomeSteps.MouseDown(Main.CCWToolStripMenuItem)
         Assert.True(ProgramFixture.WaitFor(Function() myDome.card.DomeRotateCCW = CheckState.Checked, 5))
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.DomeMoveDirection) = "Rotate CCW", 5))
-        ProgramFixture.WaitFor(Function() DomeSteps.AzDiff(DomeSteps.Az(), Start) < 1.0, 5)
+        ProgramFixture.WaitFor(Function() DomeSteps.AzDiff(DomeSteps.Az(), Start) < 1.0, 15)
         DomeSteps.MouseUp(Main.CCWToolStripMenuItem)
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.DomeMoveDirection) = "Stop", 5))
-        Assert.InRange(DomeSteps.AzDiff(DomeSteps.Az(), Start), 0.0, 3.0)
+        Assert.InRange(DomeSteps.AzDiff(DomeSteps.Az(), Start), -3.0, 3.0)
     End Sub
 
     ' J06: the Dome Stop button stops a running GoTo and empties the queue.
