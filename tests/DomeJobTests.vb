@@ -442,9 +442,10 @@ Public Class DomeJobTests
 
 #Region "Shutters"
 
-    ' J18: shutter 1 On and Off buttons open and close shutter 1.
+    ' J18: shutter 1 opened by its On button and closed from the Shutter menu; the
+    ' shutter_1_open/close Action strings then open and close it all the way.
     <Fact>
-    Public Sub Shutter_1_Buttons_Open_And_Close_Shutter_1()
+    Public Sub Shutter_1_Button_Menu_And_Action_Open_And_Close_Shutter_1()
         DomeSteps.Short_Shutter_Travel()
         DomeSteps.Click(Main.Button_Shuter_1_On)
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.Label_Shutter_1_State_Txt) = "Opening", 5))
@@ -452,11 +453,17 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.Label_Shutter_1_Position_In_Degree) = "99°", 3))
         Assert.Equal(CheckState.Checked, myDome.card.Inp(TInpRole.Shutter_1_Open))
         DomeSteps.WaitIdle()
-        DomeSteps.Click(Main.Button_Shuter_1_Off)
+        ProgramFixture.OnUi(Sub() Main.ShutterOffToolStripMenuItem.PerformClick())
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.Label_Shutter_1_State_Txt) = "Closing", 5))
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.Label_Shutter_1_State_Txt) = "Closed", 10))
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.Label_Shutter_1_Position_In_Degree) = "0°", 3))
         Assert.Equal(CheckState.Checked, myDome.card.Inp(TInpRole.Shutter_1_Close))
+        DomeSteps.WaitIdle()
+        Program.Dome.Action("shutter_1_open", "")
+        Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.ShutterState(1) = TShutterState.ShutterIsOpen, 10), "Action shutter_1_open")
+        DomeSteps.WaitIdle()
+        Program.Dome.Action("shutter_1_close", "")
+        Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.ShutterState(1) = TShutterState.ShutterIsClose, 10), "Action shutter_1_close")
     End Sub
 
     ' J19: shutter 2 opened and closed by a script run from the Scripts tab (the shutter 2

@@ -1154,16 +1154,16 @@ Public Class Dome
                 str_return = Get_TelescopeToDomePosition()
 
             Case "shutter_1_open"
-                myDomeShutter_Open_Top(1)
+                DomeAction_List_Add_Command(CardIo.TAction.Shutter_1_Open, 0, 0, "")
 
             Case "shutter_1_close"
-                myDomeShutter_Close_Top(1)
+                DomeAction_List_Add_Command(CardIo.TAction.Shutter_1_Close, 0, 0, "")
 
             Case "shutter_2_open"
-                myDomeShutter_Open_Top(2)
+                DomeAction_List_Add_Command(CardIo.TAction.Shutter_2_Open, 0, 0, "")
 
             Case "shutter_2_close"
-                myDomeShutter_Close_Top(2)
+                DomeAction_List_Add_Command(CardIo.TAction.Shutter_2_Close, 0, 0, "")
 
             Case "calibrate_dome_az_encoder"
                 Dome_Calibrate_Az_Encoder()

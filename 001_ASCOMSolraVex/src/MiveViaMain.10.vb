@@ -697,13 +697,13 @@ Partial Public Class MiveViaMain
 
     Private Sub ShutterOnToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShutterOnToolStripMenuItem.Click
 
-        Dome_TopLevel_Command.myDomeShutter_Open_Top(1)
+        DomeAction_List_Add_Command(CardIo.TAction.Shutter_1_Open, 0, 0, "")
 
     End Sub
 
     Private Sub ShutterOffToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShutterOffToolStripMenuItem.Click
 
-        Dome_TopLevel_Command.myDomeShutter_Close_Top(1)
+        DomeAction_List_Add_Command(CardIo.TAction.Shutter_1_Close, 0, 0, "")
 
     End Sub
 
