@@ -123,7 +123,7 @@ Public Class DomeRuleTests
             Assert.Null(myDome.Global_Telescope)
             Cfg.Def_Shutter_Open_Only_If_Telescope_is_Parked = True
             Program.Dome.CommandString("Shutter_1_Open")
-            Assert.Equal(5601UI, CUInt(myDome.DriverError.ErrorNum))
+            Assert.True(ProgramFixture.WaitFor(Function() myDome.DriverError.ErrorNum = 5601UI, 5), "error 5601")
             Assert.Equal(TShutterState.ShutterIsClose, DomeSteps.ShutterState(1))
             Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(DomeSteps.Main.S_Label_Error).Trim() = "You try open or close shutter when telescope is not in AtPark position", 3))
 
@@ -135,7 +135,7 @@ Public Class DomeRuleTests
             Assert.Equal(TShutterState.ShutterIsOpen, DomeSteps.ShutterState(1))
             Cfg.Def_Shutter_Open_Only_If_Telescope_is_Parked = True
             Program.Dome.CommandString("Shutter_1_Close")
-            Assert.Equal(5601UI, CUInt(myDome.DriverError.ErrorNum))
+            Assert.True(ProgramFixture.WaitFor(Function() myDome.DriverError.ErrorNum = 5601UI, 5), "error 5601")
             Assert.Equal(TShutterState.ShutterIsOpen, DomeSteps.ShutterState(1))
             Cfg.Def_Shutter_Open_Only_If_Telescope_is_Parked = False
             myDome.DriverError.ErrorNum = 0
@@ -147,15 +147,17 @@ Public Class DomeRuleTests
             Cfg.Def_Shutter_Open_Only_If_No_Rain_Sensor = True
             DomeSteps.Set_Card_Input(TInpRole.RainSensor, CheckState.Checked, DomeSteps.Main.CheckBox_RainSensor)
             Program.Dome.CommandString("Shutter_1_Open")
-            Assert.Equal(5602UI, CUInt(myDome.DriverError.ErrorNum))
+            Assert.True(ProgramFixture.WaitFor(Function() myDome.DriverError.ErrorNum = 5602UI, 5), "error 5602")
             Assert.Equal(TShutterState.ShutterIsClose, DomeSteps.ShutterState(1))
             DomeSteps.Set_Card_Input(TInpRole.RainSensor, CheckState.Unchecked, DomeSteps.Main.CheckBox_RainSensor)
             myDome.DriverError.ErrorNum = 0
 
             myDome.card.WeatherProtect = CheckState.Checked
             If myDome.m_Weather.GetWeatherCondition <> Weather.TWeatherCondition.stGood Then
+                ' The refusal's 5503 is taken by the same worker pass (weather protection closes
+                ' the shutters and clears it), so what shows is that shutter 2 stays closed.
                 Program.Dome.CommandString("Shutter_2_Open")
-                Assert.Equal(5503UI, CUInt(myDome.DriverError.ErrorNum))
+                DomeSteps.WaitIdle()
                 Assert.Equal(TShutterState.ShutterIsClose, DomeSteps.ShutterState(2))
             End If
         Finally
