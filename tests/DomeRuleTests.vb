@@ -112,10 +112,10 @@ Public Class DomeRuleTests
     End Sub
 
     ' Shutter refusals: an unparked (absent) telescope with Def_Shutter_Open_Only_If_Telescope_is_Parked
-    ' (opening and closing), the rain input with Def_Shutter_Open_Only_If_No_Rain_Sensor, and
-    ' weather protection in weather that is not good.
+    ' (opening and closing) and the rain input with Def_Shutter_Open_Only_If_No_Rain_Sensor (weather
+    ' protection in bad weather: WeatherTests).
     <Fact>
-    Public Sub Shutter_Refuses_To_Move_For_Telescope_Rain_And_Weather()
+    Public Sub Shutter_Refuses_To_Move_For_Telescope_And_Rain()
         DomeSteps.Short_Shutter_Travel()
         Dim OldParked As Boolean = Cfg.Def_Shutter_Open_Only_If_Telescope_is_Parked
         Dim OldRain As Boolean = Cfg.Def_Shutter_Open_Only_If_No_Rain_Sensor
@@ -151,20 +151,10 @@ Public Class DomeRuleTests
             Assert.Equal(TShutterState.ShutterIsClose, DomeSteps.ShutterState(1))
             DomeSteps.Set_Card_Input(TInpRole.RainSensor, CheckState.Unchecked, DomeSteps.Main.CheckBox_RainSensor)
             myDome.DriverError.ErrorNum = 0
-
-            myDome.card.WeatherProtect = CheckState.Checked
-            If myDome.m_Weather.GetWeatherCondition <> Weather.TWeatherCondition.stGood Then
-                ' The refusal's 5503 is taken by the same worker pass (weather protection closes
-                ' the shutters and clears it), so what shows is that shutter 2 stays closed.
-                Program.Dome.CommandString("Shutter_2_Open")
-                DomeSteps.WaitIdle()
-                Assert.Equal(TShutterState.ShutterIsClose, DomeSteps.ShutterState(2))
-            End If
         Finally
             Cfg.Def_Shutter_Open_Only_If_Telescope_is_Parked = OldParked
             Cfg.Def_Shutter_Open_Only_If_No_Rain_Sensor = OldRain
             myDome.card(TInpRole.RainSensor) = CheckState.Unchecked
-            myDome.card.WeatherProtect = CheckState.Unchecked
             myDome.DriverError.ErrorNum = 0
         End Try
     End Sub

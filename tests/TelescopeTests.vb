@@ -20,7 +20,8 @@ Public Class TelescopeTests
     Private ReadOnly Mount As SimulatedMount = SimulatedMount.Mount
     Private ReadOnly Saved As New Dictionary(Of String, Object)
     Private Shared ReadOnly Names() As String = {"Def_Telescope_Type", "Def_TelescopePositionScanInterval", "Def_Site_Latitude_Direction",
-        "Def_Site_Latitude_Degrees", "Def_Site_Longitude_Direction", "Def_Site_Longitude_Degrees", "Def_Site_Elevation", "Def_Telescope_IP_Port_For_CdC"}
+        "Def_Site_Latitude_Degrees", "Def_Site_Longitude_Direction", "Def_Site_Longitude_Degrees", "Def_Site_Elevation", "Def_Telescope_IP_Port_For_CdC",
+        "Def_TelescopeParkSensorType"}
     Private Const DriverID As String = "ASCOM.SolraVex.DomeLS"
     Private ReadOnly SavedDriver As String
     Private CdC As CartesDuCiel.CdCServer = Nothing
@@ -216,6 +217,23 @@ Public Class TelescopeTests
         Assert.True(ProgramFixture.WaitFor(Function() Not Mount.AtPark And Text(Main.ButtonTelescopePark) = "Park" And Text(Main.Telescope_Status) = "Track Conn", 20),
                     Text(Main.Telescope_Status))
         Assert.True(Mount.Tracking)
+    End Sub
+
+    ' Config's park sensor "MiveVia Card Telescope AtPark Sensor": the board's scope-at-home input
+    ' tells AtPark, whatever the driver says.
+    <Fact>
+    Public Sub Card_Park_Sensor_Reads_The_Scope_At_Home_Input()
+        S.Def_TelescopeParkSensorType = "MiveVia Card Telescope AtPark Sensor"
+        ConnectAs("ASCOM")
+        If Mount.AtPark Then Mount.Unpark()
+        Try
+            DomeSteps.Set_Card_Input(CardIo.TInpRole.ScopeAthome, CheckState.Checked, Main.CheckBox_ScopeAtHome)
+            Assert.True(ProgramFixture.WaitFor(Function() Text(Main.Telescope_Status).StartsWith("AtPark"), 10), Text(Main.Telescope_Status))
+            DomeSteps.Set_Card_Input(CardIo.TInpRole.ScopeAthome, CheckState.Unchecked, Main.CheckBox_ScopeAtHome)
+            Assert.True(ProgramFixture.WaitFor(Function() Not Text(Main.Telescope_Status).StartsWith("AtPark"), 10), Text(Main.Telescope_Status))
+        Finally
+            myDome.card(CardIo.TInpRole.ScopeAthome) = CheckState.Unchecked
+        End Try
     End Sub
 
     <Fact>

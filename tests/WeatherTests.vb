@@ -154,7 +154,7 @@ Public Class WeatherTests
     ''' J42-J44 + J17: with the program's own Weather object (made at start with no station, type
     ''' "None"), choosing a station type and writing its file shows the values on the Weather tab and
     ''' "Good Weather"; rain in the file turns it to "Bad Weather" (dark red) and, with weather
-    ''' protection on, the opening shutter of the simulated card closes again.
+    ''' protection on, the opening shutter of the simulated card closes again and may not open.
     ''' </summary>
     <Fact>
     Public Sub Weather_Tab_Shows_The_Station_And_Rain_Closes_The_Open_Shutter_With_Weather_Protection()
@@ -185,6 +185,10 @@ Public Class WeatherTests
             Assert.Equal(System.Drawing.Color.DarkRed, colour)
             Assert.True(ProgramFixture.WaitFor(Function() myDome.card.Shutter_1_State = CardIo.TShutterState.ShutterIsClose, 20), "shutter did not close")
             Assert.Equal(1, CInt(Program.Dome.ShutterStatus)) ' shutterClosed
+            ' Opening again is refused (5503; the worker takes the code in the same pass, as it
+            ' closes the shutters): the shutter does not move.
+            Program.Dome.CommandString("Shutter_1_Open")
+            Assert.False(ProgramFixture.WaitFor(Function() myDome.card.Shutter_1_State <> CardIo.TShutterState.ShutterIsClose, 5), "shutter moved")
         Finally
             Put("VWS_data.txt", "vws.txt")
             If myDome.card.WeatherProtect = CheckState.Checked Then ProgramFixture.OnUi(Sub() Form.Button_Weather_Protect.PerformClick())

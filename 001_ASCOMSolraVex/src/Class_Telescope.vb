@@ -510,7 +510,7 @@ Public Class Class_Telescope
                             ' 45.07 becomes 45.1 and does not.
                             Local_ScopeAtPark = (Math.Round(Alt, tmp) = Math.Round(My.Settings.Def_TelescopeAtPark_Alt, tmp)) And (Math.Round(Az, tmp) = Math.Round(My.Settings.Def_TelescopeAtPark_Az, tmp))
                         End If
-                    Case "Dome Card AtPark Sensor"
+                    Case "MiveVia Card Telescope AtPark Sensor"
                         If Dome_TopLevel_Command.MiveViaUSB_cardExists_Top(myDome.card) Then
                             If (myDome.card.CardType = CardIo.TCardTypes.stMiveViaUSBCard_Simulator) Or
                                 (myDome.card.CardType = CardIo.TCardTypes.stMiveViaUSBCard_v20) Or
