@@ -127,11 +127,9 @@ Public Class DomeSteps
 
     ''' <summary>
     ''' Reopens the card with the Reconnect button while Def_Shutter_x_MaxOpeningTime is 4 s: the
-    ''' simulated shutters then travel in 2.4 s. The counters are saved first, as the Config button
-    ''' does, so the reopened card starts where the dome stands; the settings are restored after.
+    ''' simulated shutters then travel in 2.4 s. The settings are restored after.
     ''' </summary>
     Public Shared Sub Reconnect_Card_With_Short_Shutter_Travel()
-        ProgramFixture.OnUi(Sub() Main.SaveDomeCounters())
         Dim Old1 As Integer = Cfg.Def_Shutter_1_MaxOpeningTime
         Dim Old2 As Integer = Cfg.Def_Shutter_2_MaxOpeningTime
         Cfg.Def_Shutter_1_MaxOpeningTime = 4
@@ -691,11 +689,13 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.LabelCurrentDomePosition) = Astro32.FmtSexa(DomeSteps.Az(), False), 3))
     End Sub
 
-    ' J29: the Reconnect button opens a new card object; the dome keeps its position.
+    ' J29: the Reconnect button opens a new card object for the same board; the dome keeps its
+    ' position, not the counter saved in the settings (read at the first open only).
     <Fact>
     Public Sub Reconnect_Button_Reopens_The_Card()
         Dim OldCard As Object = myDome.card
         Dim Counter As Long = myDome.DomeAzCounter
+        Cfg.Def_Dome_Counter_Az = Counter + 100
         DomeSteps.Reconnect_Card_With_Short_Shutter_Travel()
         Assert.NotSame(OldCard, myDome.card)
         Assert.True(myDome.card.CardExists)
@@ -705,6 +705,29 @@ Public Class DomeJobTests
         Program.Dome.CommandString("Rel_CCD_On")
         Assert.True(ProgramFixture.WaitFor(Function() myDome.card.CCDOnOff = CheckState.Checked, 3))
         Assert.True(CBool(Program.Dome.Connected))
+    End Sub
+
+    ' J58: Restore Default's card loop time of 1 ms: the worker reads the card as often as the
+    ' wait lets it, and the window keeps up: a GoTo runs and shows its position, a call on the
+    ' window's thread is answered at once.
+    <Fact>
+    Public Sub Card_Loop_Time_Of_1_ms_Leaves_The_Window_Answering()
+        Dim Old As Integer = Cfg.Def_Card_Read_Loop_Time_in_Miliseconds
+        Cfg.Def_Card_Read_Loop_Time_in_Miliseconds = 1
+        Try
+            Threading.Thread.Sleep(3000)
+            Dim Target As Double = Math.Round(myDome.Mod360(DomeSteps.Az() + 10), 1)
+            ProgramFixture.OnUi(Sub() Main.CurrentDomeGoToPosition.Text = Target.ToString(Globalization.CultureInfo.InvariantCulture))
+            DomeSteps.Click(Main.ButtonGoTo)
+            DomeSteps.WaitIdle()
+            Assert.InRange(DomeSteps.AzDiff(DomeSteps.Az(), Target), 0.0, 1.0)
+            Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.LabelCurrentDomePosition) = Astro32.FmtSexa(DomeSteps.Az(), False), 2))
+            Dim Watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+            ProgramFixture.OnUi(Sub() Main.Refresh())
+            Assert.InRange(Watch.ElapsedMilliseconds, 0L, 1000L)
+        Finally
+            Cfg.Def_Card_Read_Loop_Time_in_Miliseconds = Old
+        End Try
     End Sub
 
     ' J30: the delta thermostat switches its relay after the next internal sensor read.

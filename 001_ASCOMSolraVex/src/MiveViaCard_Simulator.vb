@@ -325,23 +325,37 @@ Public Class MiveViaCard_Simulator
     End Property
 
     ''' <summary>
-    ''' Opens the board and restores the position the driver saved at its last close
-    ''' (Def_Dome_Counter_Az, Def_Dome_Counter_Rotate, Def_Shutter_x_Counter and _MaxValue), as a
-    ''' card keeping its position would. Returns 1, success.
+    ''' The board of each card type as its last close left it. Reconnecting over USB
+    ''' (DomeCardConnect_Top) makes a new card object for the same board, which has kept its
+    ''' counters, shutters, relays and inputs.
+    ''' </summary>
+    Private Shared ReadOnly m_Closed_Boards As New Dictionary(Of TCardTypes, MiveViaCard_Simulator)
+
+    ''' <summary>
+    ''' Opens the board. The first open of a card type in the program restores the position the
+    ''' driver saved at its last close (Def_Dome_Counter_Az, Def_Dome_Counter_Rotate,
+    ''' Def_Shutter_x_Counter and _MaxValue), as a card keeping its position would; a reconnect
+    ''' finds the board as it was closed. Counts per turn, shutter timings, roles and names come
+    ''' from the settings at every open. Returns 1, success.
     ''' </summary>
     Public Function CardOpen() As Integer
         SyncLock m_Lock
             Update()
             If Not m_Opened Then
+                If Not Take_Over_Closed_Board() Then
+                    m_Position = My.Settings.Def_Dome_Counter_Az
+                    m_AzCounter_Offset = 0
+                    m_RotateCounter_Offset = My.Settings.Def_Dome_Counter_Rotate - m_Position
+                    Shutter_Open_Board(m_Shutter(1), My.Settings.Def_Shutter_1_Counter, My.Settings.Def_Shutter_1_Counter_MaxValue)
+                    Shutter_Open_Board(m_Shutter(2), My.Settings.Def_Shutter_2_Counter, My.Settings.Def_Shutter_2_Counter_MaxValue)
+                End If
                 m_CountsFor360 = My.Settings.Def_DomeAzCounterFor360
                 If m_CountsFor360 < 1 Then m_CountsFor360 = 360
-                m_Position = My.Settings.Def_Dome_Counter_Az
-                m_AzCounter_Offset = 0
-                m_RotateCounter_Offset = My.Settings.Def_Dome_Counter_Rotate - m_Position
                 Dome_Motor_Stop()
-
-                Shutter_Open_Board(m_Shutter(1), My.Settings.Def_Shutter_1_Counter, My.Settings.Def_Shutter_1_Counter_MaxValue, My.Settings.Def_Shutter_1_MaxOpening_Degree, My.Settings.Def_Shutter_1_MaxOpeningTime)
-                Shutter_Open_Board(m_Shutter(2), My.Settings.Def_Shutter_2_Counter, My.Settings.Def_Shutter_2_Counter_MaxValue, My.Settings.Def_Shutter_2_MaxOpening_Degree, My.Settings.Def_Shutter_2_MaxOpeningTime)
+                m_Shutter(1).MaxOpening_Degree = My.Settings.Def_Shutter_1_MaxOpening_Degree
+                m_Shutter(1).TravelTime = Shutter_Travel_Time_For(My.Settings.Def_Shutter_1_MaxOpeningTime)
+                m_Shutter(2).MaxOpening_Degree = My.Settings.Def_Shutter_2_MaxOpening_Degree
+                m_Shutter(2).TravelTime = Shutter_Travel_Time_For(My.Settings.Def_Shutter_2_MaxOpeningTime)
 
                 Load_Roles_And_Names()
                 m_Opened = True
@@ -350,13 +364,27 @@ Public Class MiveViaCard_Simulator
         End SyncLock
     End Function
 
-    Private Sub Shutter_Open_Board(ByVal s As SimShutter, ByVal Counter As Long, ByVal Counter_MaxValue As Long, ByVal MaxOpening_Degree As Double, ByVal MaxOpeningTime As Integer)
+    ''' <summary>
+    ''' Takes over every field of this card type's closed board but the lock; False when no board
+    ''' of this type was closed before in the program.
+    ''' </summary>
+    Private Function Take_Over_Closed_Board() As Boolean
+        Dim Board As MiveViaCard_Simulator = Nothing
+        SyncLock m_Closed_Boards
+            If Not m_Closed_Boards.TryGetValue(m_CardType, Board) Then Return False
+            m_Closed_Boards.Remove(m_CardType)
+        End SyncLock
+        For Each Field In GetType(MiveViaCard_Simulator).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If Field.Name <> NameOf(m_Lock) Then Field.SetValue(Me, Field.GetValue(Board))
+        Next
+        Return True
+    End Function
+
+    Private Sub Shutter_Open_Board(ByVal s As SimShutter, ByVal Counter As Long, ByVal Counter_MaxValue As Long)
         s.Counter_MaxValue = Max(1, Counter_MaxValue)
         s.Pulses = If(Counter_MaxValue > 1, Counter_MaxValue, 99)
         s.Counter = Min(Max(0, Counter), s.Counter_MaxValue)
         s.Travel = s.Counter / s.Counter_MaxValue
-        s.MaxOpening_Degree = MaxOpening_Degree
-        s.TravelTime = Shutter_Travel_Time_For(MaxOpeningTime)
         Shutter_Motor_Stop(s, TShutterState.ShutterStop)
     End Sub
 
@@ -367,6 +395,9 @@ Public Class MiveViaCard_Simulator
             Shutter_Motor_Stop(m_Shutter(1), TShutterState.ShutterStop)
             Shutter_Motor_Stop(m_Shutter(2), TShutterState.ShutterStop)
             m_Opened = False
+        End SyncLock
+        SyncLock m_Closed_Boards
+            m_Closed_Boards(m_CardType) = Me
         End SyncLock
     End Sub
 

@@ -19,9 +19,13 @@ Namespace ASCOM.Utilities
         ''' <summary>
         ''' Waits about Milliseconds. On a WinForms thread the events keep running meanwhile, as the
         ''' Platform's pumps its messages; on any other thread it only sleeps.
+        ''' The Platform's wait runs on Windows' system timer, which ticks every 15.6 ms by default:
+        ''' a wait of 1 to 15 ms lasts a whole tick there, and so it does here (a card loop time of
+        ''' 1 ms then reads the card about 64 times a second, not a thousand).
         ''' </summary>
         Public Sub WaitForMilliseconds(ByVal Milliseconds As Integer)
             Dim Watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+            If Milliseconds > 0 Then Milliseconds = Math.Max(Milliseconds, 16)
             Dim IsUiThread As Boolean = TypeOf SynchronizationContext.Current Is WindowsFormsSynchronizationContext
             Do
                 Dim Remaining As Long = Milliseconds - Watch.ElapsedMilliseconds
