@@ -15,4 +15,32 @@ Public Class StartTests
         Assert.InRange(az, 0.0, 360.0)
         Assert.Equal(CardIo.TCardTypes.stMiveViaUSBCard_Simulator, myDome.card.CardType)
     End Sub
+
+    ''' <summary>
+    ''' Help > Setup Wizard, with the server's folder current as README starts it (the build's
+    ''' Driver_LS), starts the wizard beside it, ..\Driver_LS\Setup.exe; the wizard stays up (one that
+    ''' cannot load its start ends at once) and the driver keeps answering.
+    ''' </summary>
+    <Fact>
+    Public Sub Help_Setup_Wizard_Starts_The_Wizard_Beside_The_Server()
+        Dim Net48 As IO.DirectoryInfo = New IO.FileInfo(GetType(StartTests).Assembly.Location).Directory
+        Dim Build As String = IO.Path.Combine(Net48.Parent.Parent.Parent.Parent.FullName, "bin", Net48.Parent.Name, "Driver_LS")
+        Dim Wizard = Function() Process.GetProcesses().FirstOrDefault(
+            Function(p) IO.File.Exists("/proc/" & p.Id & "/cmdline") AndAlso IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("Driver_LS\Setup.exe"))
+        Dim OldDir As String = CurDir()
+        ChDir(Build)
+        Try
+            ProgramFixture.OnUi(Sub() myDome.MiveViaMainForm.ToolStripMenuItem_Setup.PerformClick())
+        Finally
+            ChDir(OldDir)
+        End Try
+        Assert.True(ProgramFixture.WaitFor(Function() Wizard() IsNot Nothing, 10), "no wizard started")
+        Dim Started As Process = Wizard()
+        Try
+            Assert.False(Started.WaitForExit(8000), "the wizard ended")
+            Assert.True(CBool(Program.Dome.Connected))
+        Finally
+            If Not Started.HasExited Then Started.Kill()
+        End Try
+    End Sub
 End Class

@@ -10,6 +10,9 @@ dotnet build stubs/Notepad/Notepad.vbproj -c Release -nologo -v:q || exit 1
 chmod +x stubs/Notepad/bin/Release/net48/notepad.exe
 export PATH="$root/stubs/Notepad/bin/Release/net48:$PATH"
 export MONO_IOMAP=all
+# Help > Setup Wizard starts ..\Driver_LS\Setup.exe: Mono finds the file (MONO_IOMAP) but takes the
+# path before its last '/' as the wizard's folder, so MONO_PATH names the programs' folder.
+export MONO_PATH="$root/bin/Release/Driver_LS"
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)
 # The program keeps its settings and ASCOM profile under $HOME: the tests get a home of their own.

@@ -39,11 +39,24 @@ Namespace LocalServer.ASCOM.SolraVex
         ''' card-exists check and the workers read it) and runs it until it closes.
         ''' </summary>
         Private Shared Sub RunMainForm()
+            RemoveHandler Application.ThreadException, AddressOf Show_ThreadException
+            AddHandler Application.ThreadException, AddressOf Show_ThreadException
             Dim MainForm As New MiveViaMain
             myDome.MiveViaMainForm = MainForm
             Application.Run(MainForm)
             ' Closed: a Dome or Switch created later starts the main window again.
             If myDome.MiveViaMainForm Is MainForm Then myDome.MiveViaMainForm = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' An error that leaves a window's event handler shows the error dialog and the program goes
+        ''' on, as Windows Forms does by default on .NET Framework (Mono's ends the process unless the
+        ''' program handles Application.ThreadException).
+        ''' </summary>
+        Public Shared Sub Show_ThreadException(ByVal sender As Object, ByVal e As ThreadExceptionEventArgs)
+            Using Dialog As New ThreadExceptionDialog(e.Exception)
+                Dialog.ShowDialog()
+            End Using
         End Sub
 
         ''' <summary>
