@@ -510,6 +510,8 @@ Public Class DomeJobTests
 
         DomeSteps.Click(Main.Button_Shuter_1_Off)
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.ShutterState(1) = TShutterState.ShutterIsClosing, 5))
+        ' A few degrees of travel first (the short travel runs about 40° a second).
+        Threading.Thread.Sleep(200)
         ProgramFixture.OnUi(Sub() Main.ShutterStopToolStripMenuItem.PerformClick())
         Assert.Equal(TShutterState.ShutterStop, DomeSteps.ShutterState(1))
         Assert.InRange(myDome.card.Shutter_1_Degrees_Position, 1.0, Angle - 1)
