@@ -116,6 +116,16 @@ Public Class CardTests
             card.DomeRotate(CardIo.TDomeState.DomeRotateCW, 40)
             Assert.True(ProgramFixture.WaitFor(Stopped, 10))
             Assert.Equal(start - (40 - CInt(Math.Round(inertia / 2))), card.CardReadCounter(role, CardIo.TDomeState.DomeStop))
+            ' An inertia above the count sends no move: the corrected count stops at 0.
+            Dim OldInertia As String = ASCOM.SolraVex.My.MySettings.Default.Def_DomeInertia
+            Try
+                ASCOM.SolraVex.My.MySettings.Default.Def_DomeInertia = "100"
+                Dim before As Integer = card.CardReadCounter(role, CardIo.TDomeState.DomeStop)
+                card.DomeRotate(CardIo.TDomeState.DomeRotateCW, 40)
+                Assert.Equal(before, card.CardReadCounter(role, CardIo.TDomeState.DomeStop))
+            Finally
+                ASCOM.SolraVex.My.MySettings.Default.Def_DomeInertia = OldInertia
+            End Try
             Assert.Equal(CheckState.Unchecked, card(CardIo.TInpRole.AtHome))
             ' The card homes itself: CCW to the home mark, where it stops with the input set.
             card.FindHome()

@@ -659,9 +659,9 @@ Public Class CardIo
                 Case 0 To 25
                     l_DeltaAzCounter = DeltaAzCounter
                 Case 26 To 65
-                    l_DeltaAzCounter = DeltaAzCounter - Round(CDbl(DomeInertia) / 2)
+                    l_DeltaAzCounter = Max(0.0, DeltaAzCounter - Round(CDbl(DomeInertia) / 2))
                 Case Else
-                    l_DeltaAzCounter = DeltaAzCounter - CDbl(DomeInertia)
+                    l_DeltaAzCounter = Max(0.0, DeltaAzCounter - CDbl(DomeInertia))
             End Select
         End If
 
