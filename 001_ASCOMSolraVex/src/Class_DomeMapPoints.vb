@@ -43,6 +43,7 @@ Public Class Class_DomeMapPoints
   End Sub
   Public Sub delete(index)
     Dim p As Point = MapPoints.Item(index)
+    If p.PierFlip Then m_NumberOfPoints_Oposite -= 1 Else m_NumberOfPoints_Normal -= 1
     MapPoints.Remove(p) : MapPointsChanged = True
   End Sub
   Public Sub MapPointsRelaseMemory()
@@ -205,6 +206,7 @@ Public Class Class_DomeMapPoints
     Dim Lat As Integer
     Dim lng As Integer
     MapPoints.Clear()
+    m_NumberOfPoints_Normal = 0 : m_NumberOfPoints_Oposite = 0
     Randomize()
     For lng = 0 To 360 Step 5
       For Lat = 0 To 85 Step 5
@@ -227,6 +229,7 @@ Public Class Class_DomeMapPoints
     Dim Lat As Integer
     Dim lng As Integer
     MapPoints.Clear()
+    m_NumberOfPoints_Normal = 0 : m_NumberOfPoints_Oposite = 0
     For lng = 0 To 360 Step GridAz
       For Lat = 0 To 90 Step GridAlt
         Dim t_az As Double = lng
@@ -249,6 +252,7 @@ Public Class Class_DomeMapPoints
     Dim Lat As Double
     Dim lng As Double
     MapPoints.Clear()
+    m_NumberOfPoints_Normal = 0 : m_NumberOfPoints_Oposite = 0
     Dim FlagTemp As Boolean = My.Settings.Def_MapPoint_UseMapPoint
     My.Settings.Def_MapPoint_UseMapPoint = False
     If Not (myDome.Global_Telescope Is Nothing) Then
