@@ -142,6 +142,9 @@ Public Class TelescopeTests
         Dim none As New Class_Telescope("no Scope")
         none.Connect = True
         Assert.False(none.Connect)
+        Dim unknown As New Class_Telescope("Unknown")
+        unknown.Connect = True
+        Assert.False(unknown.Connect)
 
         CdC = New CartesDuCiel.CdCServer
         Dim port As Integer = FreePort()

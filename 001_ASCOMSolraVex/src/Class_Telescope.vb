@@ -83,7 +83,7 @@ Public Class Class_Telescope
                 Get_Site_Elevation_From_Settings()
                 Get_Site_Latitude_From_Settings()
                 Get_Site_Longitude_From_Settings()
-                Local_TelescopeIsConnected = True
+                Local_TelescopeIsConnected = False
                 Local_Site_Lat = Get_Site_Latitude_From_Settings()
                 Local_Site_Long = Get_Site_Longitude_From_Settings()
                 Local_Site_Elevation = Get_Site_Elevation_From_Settings()
@@ -171,8 +171,8 @@ Public Class Class_Telescope
             ' Must stay after the Alt/Az assignment above, because HourAngle_Calculate converts
             ' from Local_Alt and Local_Az.
             Local_HourAngle = HourAngle_Calculate
-            Local_SideOfPier = SideOfPier_Calculate
             Local_PartOfTheSky = PartOfTheSky_Calculate
+            Local_SideOfPier = SideOfPier_Calculate
             Local_TelescopeIsConnected = O_Telescope.Connect
 
             ' When this setting is off, Local_Slewing is not touched here and the Slewing getter
@@ -194,9 +194,9 @@ Public Class Class_Telescope
             old_Dec = Local_Dec
             old_Ra = Local_Ra
         Catch ex As Exception
-            ' Any failure in this sequence drops the driver object. Members that then call
-            ' O_Telescope without a Nothing check will raise.
-            O_Telescope = Nothing
+            ' Any failure in this sequence keeps the driver object and marks the reading as
+            ' failed; the next call reads the driver again.
+            Local_errorInfo = ErrorInfo.UnexpectedError
         End Try
     End Sub
 
