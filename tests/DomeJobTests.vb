@@ -815,6 +815,14 @@ Public Class DomeJobTests
         ' it with the simulated mount); here only the switch off.
         Program.Dome.Slaved = False
         Assert.False(CBool(Program.Dome.Slaved))
+        Dim OldDisabled As Boolean = Cfg.Def_ASCOM_Disable_SlewTo_Azimuth
+        Try
+            Cfg.Def_ASCOM_Disable_SlewTo_Azimuth = True
+            Assert.Throws(Of ASCOM.PropertyNotImplementedException)(Sub() Program.Dome.Slaved = True)
+            Assert.False(CBool(Program.Dome.Slaved))
+        Finally
+            Cfg.Def_ASCOM_Disable_SlewTo_Azimuth = OldDisabled
+        End Try
         Assert.Equal(CheckState.Unchecked, myDome.card.ScopeSync)
         DomeSteps.WaitIdle()
         myDome.MiveViaMainForm.MyDome_GoTo(CStr(Start))
@@ -829,7 +837,7 @@ Public Class DomeJobTests
         Try
             Program.Dome.OpenShutter()
             Assert.Equal(0, CInt(Program.Dome.ShutterStatus))
-            Assert.Throws(Of ASCOM.PropertyNotImplementedException)(Sub() Program.Dome.SlewToAltitude(30.0))
+            Assert.Throws(Of ASCOM.MethodNotImplementedException)(Sub() Program.Dome.SlewToAltitude(30.0))
             Cfg.Def_ASCOM_Disable_SlewTo_ALt = False
             Assert.True(CBool(Program.Dome.CanSetAltitude))
             Program.Dome.SlewToAltitude(30.0)
@@ -882,6 +890,7 @@ Public Class DomeJobTests
         Assert.Equal("", CStr(Program.Dome.Action("Rel_Light_On", "")))
         Assert.True(ProgramFixture.WaitFor(Function() myDome.card.LightOnOff = CheckState.Checked, 3))
         Assert.Equal("1", CStr(Program.Dome.CommandString("rel_light_get_state")))
+        Assert.Equal("1", CStr(Program.Dome.Action("Rel_Light_Get_State", "")))
         Program.Dome.CommandBlind("Rel_Light_Off")
         Assert.True(ProgramFixture.WaitFor(Function() CStr(Program.Dome.CommandString("Rel_Light_Get_State")) = "0", 3))
         Assert.Equal("1", CStr(Program.Dome.CommandString("Card_Power_Get_State")))
@@ -889,7 +898,7 @@ Public Class DomeJobTests
         Assert.False(CBool(Program.Dome.CommandBool("Internal_Sensor_Rain")))
         Assert.Equal("", CStr(Program.Dome.CommandString("no_such_command")))
 
-        Program.Dome.Action("Dome_Relative_Rotate 8", "")
+        Program.Dome.Action("Dome_Relative_Rotate", "8")
         Assert.True(ProgramFixture.WaitFor(Function() myDome.Slewing, 5))
         DomeSteps.WaitIdle()
         Assert.InRange(DomeSteps.AzDiff(DomeSteps.Az(), Start + 8), 0.0, 1.0)

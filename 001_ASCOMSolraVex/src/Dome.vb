@@ -324,12 +324,12 @@ Public Class Dome
                 End If
             Else
                 If mDomeConnected Then
-                    ' The flag is cleared only while the main form exists. With no form the
-                    ' driver keeps reporting connected.
+                    ' The pause runs only while the main form exists. The flag is always
+                    ' cleared.
                     If Not myDome.MiveViaMainForm Is Nothing Then
                         Dome_TopLevel_Command.Pause_Soft(500)
-                        mDomeConnected = False
                     End If
+                    mDomeConnected = False
                 End If
 
             End If
@@ -493,8 +493,8 @@ Public Class Dome
         End Get
         Set(ByVal value As Boolean)
             myDome.log.AddToASCOMLog("SET", "Slaved", value.ToString)
-            m_slaved = value
             If Global.ASCOM.SolraVex.My.Settings.Def_ASCOM_Disable_SlewTo_Azimuth Then Throw New PropertyNotImplementedException("Slaved is disabled by Dome Config")
+            m_slaved = value
             ' Turning slaving on sets Mode and queues the sync command, then pauses 2000
             ' before returning. Turning it off writes ScopeSync = 0 and DomeStop = 1 directly
             ' to the card and waits for the dome to stop.
@@ -526,7 +526,7 @@ Public Class Dome
 
     Public Sub SlewToAltitude(ByVal Altitude As Double) Implements IDomeV2.SlewToAltitude
         myDome.log.AddToASCOMLog("Sub", "SlewToAltitude", Altitude.ToString)
-        If Global.ASCOM.SolraVex.My.Settings.Def_ASCOM_Disable_SlewTo_ALt Then Throw New PropertyNotImplementedException("SlewToAltitude is disabled by Dome Config")
+        If Global.ASCOM.SolraVex.My.Settings.Def_ASCOM_Disable_SlewTo_ALt Then Throw New MethodNotImplementedException("SlewToAltitude is disabled by Dome Config")
         Altitude = My_CDbl(Altitude)
         ' Accepts 0 to 99 inclusive. An out-of-range value raises ArgumentOutOfRangeException,
         ' whereas the azimuth methods raise InvalidValueException.
@@ -543,7 +543,7 @@ Public Class Dome
 
     Public Sub SlewToAzimuth(ByVal Azimuth As Double) Implements IDomeV2.SlewToAzimuth
         myDome.log.AddToASCOMLog("Sub", "SlewToAzimuth", Azimuth.ToString)
-        If Global.ASCOM.SolraVex.My.Settings.Def_ASCOM_Disable_SlewTo_Azimuth = True Then Throw New PropertyNotImplementedException("SlewToAzimuth is disabled by Dome Config")
+        If Global.ASCOM.SolraVex.My.Settings.Def_ASCOM_Disable_SlewTo_Azimuth = True Then Throw New MethodNotImplementedException("SlewToAzimuth is disabled by Dome Config")
 
         Azimuth = My_CDbl(Azimuth)
         ' Both ends are accepted, so 0 and 360 are both valid targets.
@@ -562,7 +562,7 @@ Public Class Dome
 
     Public Sub SyncToAzimuth(ByVal Azimuth As Double) Implements IDomeV2.SyncToAzimuth
         myDome.log.AddToASCOMLog("Sub", "SyncToAzimuth", Azimuth.ToString)
-        If Global.ASCOM.SolraVex.My.Settings.Def_ASCOM_Disable_SlewTo_Azimuth = True Then Throw New PropertyNotImplementedException("SyncToAzimuth is disabled by Dome Config")
+        If Global.ASCOM.SolraVex.My.Settings.Def_ASCOM_Disable_SlewTo_Azimuth = True Then Throw New MethodNotImplementedException("SyncToAzimuth is disabled by Dome Config")
 
         Azimuth = My_CDbl(Azimuth)
         If Azimuth < 0 Or Azimuth > 360 Then Throw New ASCOM.InvalidValueException("SyncToAzimuth", Azimuth, "Range is 0-360")
@@ -589,7 +589,7 @@ Public Class Dome
     Public Function Action(ByVal ActionName As String, ByVal ActionParameters As String) As String Implements IDomeV2.Action
         'Called by the Client application to perform a device specific action.
         Dim Command As String = ""
-        ASCOM_Command_Procesor(ActionName)
+        Command = ASCOM_Command_Procesor(ActionName & " " & ActionParameters)
         Return Command
 
     End Function
@@ -610,7 +610,7 @@ Public Class Dome
     Public Sub Dispose() Implements IDomeV2.Dispose
         ' After this, calls that test MiveViaMainForm Is Nothing do nothing: AbortSlew, Park,
         ' FindHome, SlewToAzimuth and SyncToAzimuth.
-        MiveViaMainForm.Close()
+        If Not MiveViaMainForm Is Nothing Then MiveViaMainForm.Close()
         MiveViaMainForm = Nothing
 
     End Sub
@@ -650,7 +650,7 @@ Public Class Dome
 
     Private Sub Wait_For_At_Park()
         Dim counter As Integer = 0
-        While AtPark() = True Or counter > 5
+        While AtPark() = False And counter <= 5
             Dome_TopLevel_Command.Pause_Soft(1000)
             counter += 1
             If myDome.DomeAction = CardIo.TAction.DomeDoNothing Then Exit While
@@ -659,7 +659,7 @@ Public Class Dome
     End Sub
     Private Sub Wait_For_At_Home()
         Dim counter As Integer = 0
-        While AtHome() = True Or counter > 5
+        While AtHome() = False And counter <= 5
             Dome_TopLevel_Command.Pause_Soft(1000)
             counter += 1
             If myDome.DomeAction = CardIo.TAction.DomeDoNothing Then Exit While
