@@ -39,7 +39,7 @@ Public Class DomeScriptProcesor
     If s(0) = "'" Then
       x = s.IndexOf("'", 1)
       Dim key As String = s.Substring(0, x + 1)
-      s = s.Substring(x + 2, Len(s) - x - 2).Trim
+      s = If(x + 2 <= Len(s), s.Substring(x + 2, Len(s) - x - 2).Trim, "")
       ReadNextSpaceValue = key
     Else
       s = s.Trim : x = s.IndexOf(" ")
@@ -112,11 +112,11 @@ Public Class DomeScriptProcesor
         Case "SCOPEGOTOCURRENTMOONPOSITION"
           Dim Moon_Planet As Planet_Struct = Get_Planet("MOON")
           Calculate_Current_Sun_Moon_Position(Moon_Planet, Now)
-          DomeAction_List_Add_Command(TAction.Info_Scope_GoToRaDec, Moon_Planet.Ra, Moon_Planet.Dec, "")
+          DomeAction_List_Add_Command(TAction.Info_Scope_GoToRaDec, Moon_Planet.Ra, Moon_Planet.Dec, s)
         Case "SCOPEGOTOCURRENTSUNPOSITION"
           Dim Sun_Planet As Planet_Struct = Get_Planet("SUN")
           Calculate_Current_Sun_Moon_Position(Sun_Planet, Now)
-          DomeAction_List_Add_Command(TAction.Info_Scope_GoToRaDec, Sun_Planet.Ra, Sun_Planet.Dec, "")
+          DomeAction_List_Add_Command(TAction.Info_Scope_GoToRaDec, Sun_Planet.Ra, Sun_Planet.Dec, s)
 
         Case "ScopeSetRates".ToUpper : DomeAction_List_Add_Command(TAction.Info_Scope_SetRates, tl.CommandParam1, tl.CommandParam2, s)
 
