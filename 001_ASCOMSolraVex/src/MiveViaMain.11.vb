@@ -95,7 +95,7 @@ Partial Public Class MiveViaMain
             End Try
             Try
                 If Not My.Settings.Def_Weather_AllSky_Camera_Ip_Address.Trim = "" Then
-                    If My.Settings.Def_Weather_AllSky_Camera_Ip_Address.Trim.StartsWith("http:\\") Or My.Settings.Def_Weather_AllSky_Camera_Ip_Address.Trim.StartsWith("http://") Then
+                    If My.Settings.Def_Weather_AllSky_Camera_Ip_Address.Trim.StartsWith("http:\\", StringComparison.OrdinalIgnoreCase) Or My.Settings.Def_Weather_AllSky_Camera_Ip_Address.Trim.StartsWith("http://", StringComparison.OrdinalIgnoreCase) Or My.Settings.Def_Weather_AllSky_Camera_Ip_Address.Trim.StartsWith("https:\\", StringComparison.OrdinalIgnoreCase) Or My.Settings.Def_Weather_AllSky_Camera_Ip_Address.Trim.StartsWith("https://", StringComparison.OrdinalIgnoreCase) Then
 
                         My.Computer.Network.DownloadFile(My.Settings.Def_Weather_AllSky_Camera_Ip_Address, FileName)
                         PictureBox_CurrentSkyImage.Image = Image.FromFile(FileName)
