@@ -131,7 +131,8 @@ Partial Public Class MiveViaMain
 
             End If
         Catch ex As Exception
-
+            myDome.log.FreeLogAdd("c:\MiveVia\FtpCommands.txt", Now & ";ERROR;" _
+                                  & ex.Message & vbCrLf)
         End Try
 
 
