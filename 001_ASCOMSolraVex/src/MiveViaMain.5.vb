@@ -38,7 +38,7 @@ Partial Public Class MiveViaMain ' SETUP / STATUS / TOPLEVEL COMMANDS...
         ' not sent again on every pass.
         Dim Same_Image = (ImageDate = CCD_Document_Date)
         If Not Same_Image Then
-            CCD_Document_Date = ImageDate  ' Diffrent image found does chagen the time stamp and save and uppload it to server.
+            Err.Clear()
 
 
             Dim FileName = My.Settings.Def_Ftp_Server_MaximDL_Photo_FileName
@@ -49,7 +49,10 @@ Partial Public Class MiveViaMain ' SETUP / STATUS / TOPLEVEL COMMANDS...
             Dim ftp_server_username = My.Settings.Def_Ftp_Server_UserName
             Dim ftp_server_password = My.Settings.Def_Ftp_Server_Password
 
-            Dome_TopLevel_Command.Ftp_Write_JPG_File_OnServer(ftp_server_addres, ftp_server_username, ftp_server_password, FileName)
+            Dim Uploaded As Boolean = Dome_TopLevel_Command.Ftp_Write_JPG_File_OnServer(ftp_server_addres, ftp_server_username, ftp_server_password, FileName)
+            If Uploaded And Err.Number = 0 Then
+                CCD_Document_Date = ImageDate  ' Diffrent image found does chagen the time stamp and save and uppload it to server.
+            End If
         End If
         On Error GoTo 0
     End Sub
