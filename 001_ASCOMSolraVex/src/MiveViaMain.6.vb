@@ -242,9 +242,6 @@ Partial Public Class MiveViaMain
         ' Mode is reset every tick and set again to Dome_SyncWithScope_On further down only while
         ' scope sync is active.
         myDome.Mode = CardIo.TAction.DomeDoNothing
-        ' one action command at a time strictly (real) In the future DomeAction will be used for other modes at the same time.
-        myDome.DomeAction = CardIo.TAction.DomeDoNothing
-
         If Not (myDome.card Is Nothing) Then
             ' derotating... it means that a Dome position command must be done to compense for the movement of the field
             If myDome.DomeAction = CardIo.TAction.DomeRotateCCW Or myDome.DomeAction = CardIo.TAction.DomeRotateCW Then
@@ -321,6 +318,9 @@ Partial Public Class MiveViaMain
                 myDome_Sync_Scope_Top(CheckState.Checked)
             End If
         End If
+
+        ' one action command at a time strictly (real) In the future DomeAction will be used for other modes at the same time.
+        myDome.DomeAction = CardIo.TAction.DomeDoNothing
 
         If Not myDome.card Is Nothing Then
             ' Scope, sky and wind following are not exclusive. Each one that is enabled is called
