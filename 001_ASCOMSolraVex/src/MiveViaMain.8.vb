@@ -364,6 +364,7 @@ Partial Public Class MiveViaMain
             List_DeltaT.Add(TimeNow, GetTemperatureFromThrmometerByName(My.Settings.Def_Thermometers_Name_1) - GetTemperatureFromThrmometerByName(My.Settings.Def_Thermometers_Name_2))
 
             ListCut(List_DeltaT)
+            ListCut(List_DeltaT)
 
             ' Relays are set only after all lists hold this tick's readings, because the
             ' thresholds are compared against the latest values.
