@@ -109,7 +109,9 @@ Partial Public Class MiveViaMain
         Label_DewPoint.Text = Format(DewPoint, "00.00") & " °C"
         ' Either source alone shows the rain picture: the card's rain input being Checked, or the
         ' weather status being stRaining. Or evaluates both sides.
-        If myDome.card.Input_RainSensor_Get = CheckState.Checked Or myDome.m_Weather.RainSensorStatus = Weather.TRainSensorStatus.stRaining Then
+        Dim Raining As Boolean = False
+        Raining = (myDome.card.Input_RainSensor_Get = CheckState.Checked Or myDome.m_Weather.RainSensorStatus = Weather.TRainSensorStatus.stRaining)
+        If Raining Then
             PictureBox_Rain.Visible = True
         Else
             PictureBox_Rain.Visible = False
@@ -250,7 +252,7 @@ Partial Public Class MiveViaMain
             For Each itemChecked In CheckedListBox_Sel_Graph.CheckedItems
                 ' Count picks the colour and, converted to ZedGraph's SymbolType, also the marker.
                 ' Curve 1 gets Blue, curve 2 gets Green, and so on.
-                Zgc.GraphPane.AddCurve(itemChecked.ToString(), InternalSensors_SelList(itemChecked.ToString()), NumToColor(Count), Count)
+                Zgc.GraphPane.AddCurve(itemChecked.ToString(), InternalSensors_SelList(itemChecked.ToString()), NumToColor(((Count - 1) Mod 11) + 1), Count)
                 Count = Count + 1
             Next
         End With
@@ -296,6 +298,10 @@ Partial Public Class MiveViaMain
         InternalSensors_SelectGraph()
         Zgc.AxisChange()
         Zgc.Refresh()
+    End Sub
+    ' ItemCheck is raised before the check state changes, so the rebuild runs after it is applied.
+    Private Sub CheckedListBox_Sel_Graph_ItemCheckDeferred(sender As Object, e As ItemCheckEventArgs) Handles CheckedListBox_Sel_Graph.ItemCheck
+        BeginInvoke(New MethodInvoker(Sub() CheckedListBox_Sel_Graph_SelectedValueChanged(sender, EventArgs.Empty)))
     End Sub
     Private Sub ShutterCounters_Display()
         If myDome.card IsNot Nothing Then
