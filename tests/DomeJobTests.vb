@@ -254,6 +254,11 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() myDome.Slewing, 5))
         DomeSteps.WaitIdle()
         Assert.InRange(DomeSteps.AzDiff(DomeSteps.Az(), Start), 0.0, 1.5)
+
+        ' An entry that is no azimuth moves nothing (it was taken as 0).
+        ProgramFixture.OnUi(Sub() Main.CurrentDomeGoToPosition.Text = "x")
+        DomeSteps.Click(Main.ButtonGoTo)
+        Assert.False(ProgramFixture.WaitFor(Function() myDome.Slewing, 3), "moved on an entry that is no azimuth")
     End Sub
 
     ' J07/J10/J11: choosing "Park" or "Home" in the GoTo combo box moves at once.

@@ -36,7 +36,7 @@ Partial Public Class MiveViaMain
     Private Sub GoToList()
         If Not Me.Created Then Exit Sub
         ' From here to "On Error GoTo 0", any runtime error is skipped and the next line runs. A
-        ' text that cannot be parsed therefore still reaches the Select Case, with tmp left at 0.
+        ' text that cannot be parsed still reaches the Select Case, where the conversion check ends it.
         On Error Resume Next
         Dim tmp As Double = 0
         Dim S As String = CurrentDomeGoToPosition.Text
@@ -73,7 +73,9 @@ Partial Public Class MiveViaMain
                 myDome.Mode = CardIo.TAction.Dome_GoToParkPosition
                 DomeAction_List_Add_Command(CardIo.TAction.Dome_GoToParkPosition, tmp, 0, "")
             Case Else
+                Err.Clear()
                 tmp = CDbl(S)
+                If Err.Number <> 0 Then Exit Sub
                 myDome.Mode = CardIo.TAction.Dome_GoToAzPosition
                 DomeAction_List_Add_Command(CardIo.TAction.Dome_GoToAzPosition, tmp, 0, "")
         End Select
@@ -398,11 +400,11 @@ Partial Public Class MiveViaMain
             Else
                 myDome.card.OnOffAllState = CheckState.Unchecked
             End If
-        End If
-        If myDome.card.OnOffAllState = CheckState.Checked Then
-            ButtonOnOff_All.Text = "OFF All"
-        Else
-            ButtonOnOff_All.Text = "ON All"
+            If myDome.card.OnOffAllState = CheckState.Checked Then
+                ButtonOnOff_All.Text = "OFF All"
+            Else
+                ButtonOnOff_All.Text = "ON All"
+            End If
         End If
     End Sub
 
@@ -412,6 +414,7 @@ Partial Public Class MiveViaMain
     ''' </summary>
     Public Sub OnOffAllRelays()
         onOffAllRelays_SetLabel()
+        If myDome.card Is Nothing Then Exit Sub
         If myDome.card.OnOffAllState = CheckState.Checked Then
             myDome.card.OnOffAllState = CheckState.Unchecked
         Else
