@@ -263,6 +263,10 @@ Public Class ScriptLogDisplayTests
         Dim ascomLog As String = ReadShared(ProgramFixture.F("MiveViaUSBCard_Log_ASCOM.txt"))
         Assert.Matches("\d{4}/\d\d/\d\d \d\d:\d\d:\d\d\| GET\| Azimuth\| ", ascomLog)
 
+        ' A log named in the settings stays there before its file exists.
+        Dim NewLog As String = ProgramFixture.F("New_Log.txt")
+        Assert.Equal(NewLog, CStr(myDome.log.GetLogFileName(NewLog, "New_Log.txt")))
+
         ' Sensor log: written by the background sensor reading.
         Dim sensorLog As String = CStr(myDome.log.GetLogFileName("c:\MiveVia\MiveViaUSBCard_InternalSensors_Log.txt", "MiveViaUSBCard_InternalSensors_Log.txt"))
         Assert.True(ProgramFixture.WaitFor(Function() ReadShared(sensorLog).Contains("Dew Point;"), 40), sensorLog)

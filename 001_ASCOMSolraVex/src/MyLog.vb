@@ -127,13 +127,13 @@ Public Class MyLog
             Dim logHeader As String = dateTimeFormat & " | " & strDomeAction
 
             Try
-                ' This stays 0 on every path, including a successful write.
+                ' This stays 0 on every path except a successful write, which sets 1.
                 AddToLog = 0 REM log file not written for some reason
                 REM Exit if log disabled
                 If (My.Settings.Def_Log_Enable <> True) Then Exit Function REM logging disabled
                 REM if default log file name is empty, take default file from computer root path
                 If (m_LogFilename_Program = "") Then
-                    ' A file name from the settings is kept as given only if that file already
+                    ' A file name from the settings is kept as given only if its folder already
                     ' exists. Otherwise the bare name is placed in the fallback folder.
                     m_LogFilename_Program = GetLogFileName(logFileName, myDome.DefaultProgramLogFileName)
                 End If
@@ -161,6 +161,7 @@ Public Class MyLog
 
                 REM Write main log entry
                 My.Computer.FileSystem.WriteAllText(logFileName, LogEntry, True)
+                AddToLog = 1
 
             Catch ex As Exception
                 ' The message box is shown while AddToLog_Lock is held. Other AddToLog callers
@@ -260,8 +261,8 @@ Public Class MyLog
     REM 
     REM ------------------------------------------------------------------------------------------------------------
     Public Function GetLogFileName(ByVal LogFileName As String, ByVal DefaultFileName As String) As Object
-        ' The given name is returned only when that file already exists and has a directory part.
-        ' A configured path whose file is not yet created is moved next to the current directory.
+        ' The given name is returned only when it has a directory part and that directory exists.
+        ' A configured path whose directory is missing is moved next to the current directory.
         SyncLock GetLogFileName_Write_To_File_Lock
             Try
                 REM Empty log file input parameter.
@@ -279,7 +280,7 @@ Public Class MyLog
 
                 REM getting directory and file names only if we have a valid log file name (No PIPE symbads in the file name)
                 REM getdirectoryname returns invalid value for illigal file names
-                If (My.Computer.FileSystem.FileExists(LogFileName) And LogDir <> "") Then
+                If (My.Computer.FileSystem.DirectoryExists(LogDir) And LogDir <> "") Then
                     REM If input log file name is valid and a path exists - return this log file name
                     Return LogFileName
                 End If
