@@ -159,6 +159,7 @@ Public Class TelescopeTests
             Assert.True(Math.Abs(t.Alt - Mount.Altitude) < 0.1, type & " Alt " & t.Alt & " mount " & Mount.Altitude)
             Assert.True(Apart(t.Az, Mount.Azimuth) < 0.1 Or Mount.Altitude > 89.9, type & " Az " & t.Az & " mount " & Mount.Azimuth)
             Assert.Equal(If(Mount.SideOfPier = 0, PierSide.pierEast, PierSide.pierWest), t.SideOfPier)
+            Assert.Equal(Mount.Tracking, CBool(t.Tracking))
             Disconnect()
         Next
 

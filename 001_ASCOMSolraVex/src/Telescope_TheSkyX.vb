@@ -317,6 +317,7 @@ Public Class Telescope_TheSkyX
                 If AtPark = False Then
 
                     Tracking = False
+                    m_Telescope.Asynchronous = 0
                     ' The adapter takes azimuth first, then altitude.
                     m_Telescope.SlewToAzAlt(Az, Alt, "")
                     Tracking = True
@@ -326,9 +327,11 @@ Public Class Telescope_TheSkyX
 
                 ' -1 is the COM Boolean True.
                 m_Telescope.Asynchronous = -1   ' Enable async
-                Tracking = False
-                m_Telescope.SlewToAzAlt(Az, Alt, "")
-                Tracking = True
+                If AtPark = False Then
+                    Tracking = False
+                    m_Telescope.SlewToAzAlt(Az, Alt, "")
+                    Tracking = True
+                End If
             End If
         End If
     End Sub
@@ -338,6 +341,7 @@ Public Class Telescope_TheSkyX
                 If AtPark = False Then
 
                     Tracking = False
+                    m_Telescope.Asynchronous = 0
                     m_Telescope.SlewToRaDec(Ra, Dec, "")
                     Tracking = True
 
@@ -345,9 +349,11 @@ Public Class Telescope_TheSkyX
             Else
 
                 m_Telescope.Asynchronous = -1
-                Tracking = False
-                m_Telescope.SlewToRaDec(Ra, Dec, "")
-                Tracking = True
+                If AtPark = False Then
+                    Tracking = False
+                    m_Telescope.SlewToRaDec(Ra, Dec, "")
+                    Tracking = True
+                End If
             End If
         End If
     End Sub
@@ -357,7 +363,7 @@ Public Class Telescope_TheSkyX
             ' This happens when it lifts off the sideral rate to 0 to set up for a GoTo
             ' GoTo seems to set it back on automatically.
             Try
-                m_Tracking = (m_Telescope.IsTracking = 0)
+                m_Tracking = (m_Telescope.IsTracking <> 0)
 
             Catch ex As Exception
             End Try
