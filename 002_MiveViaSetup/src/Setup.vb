@@ -213,9 +213,9 @@ Public Class Setup
     End Sub
 
     Private Sub DriverUpgrade()
-        ' The batch file is looked up in the current working directory, not in the application
-        ' directory that GetUrl uses.
-        Call System.Diagnostics.Process.Start(CurDir() + "\_ASCOM_Local_Server_Register.bat")
+        ' The batch file is looked up in the application directory, the same one that GetUrl
+        ' uses.
+        Call System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath + "\_ASCOM_Local_Server_Register.bat")
     End Sub
 
     ''' <summary>
