@@ -137,11 +137,11 @@ Public Class Class_DomeMapPoints
       Dim D_az As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
       Dim D_alt As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
       Dim PointStatus As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
-      Dim PierFIip As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
+      Dim PierFlip As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
 
       Dim p As New Point : p.T_az = T_az : p.T_alt = T_alt
       ' A pier flag of 0 is the normal side; any other value is the opposite side.
-      If PierFIip = False Then
+      If PierFlip = False Then
         p.PierFlip = False
         m_NumberOfPoints_Normal += 1
       Else
