@@ -1679,8 +1679,6 @@ Public Class CardIo
     ''' here do not change the result.
     ''' </summary>
     Function GoToAz_In_Range(ByVal Az As Double, ByVal GoToAz As Double, ByRef direction As TDomeState) As Boolean
-        Dim Res As Boolean = m_GoToAz_In_Range
-
         Return m_GoToAz_In_Range
     End Function
 

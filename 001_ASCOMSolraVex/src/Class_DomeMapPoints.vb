@@ -132,12 +132,12 @@ Public Class Class_DomeMapPoints
       ' The fields are read in the order Save writes them. The index only moves the reader past
       ' the first field.
       Dim PointNumber As Integer = CInt(ConvertNumber(ReadNextNumber(a)))
-      Dim T_az As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
-      Dim T_alt As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
-      Dim D_az As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
-      Dim D_alt As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
-      Dim PointStatus As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
-      Dim PierFlip As Double = CDbl(ConvertNumber(ReadNextNumber(a)))
+      Dim T_az As Double = ConvertNumber(ReadNextNumber(a))
+      Dim T_alt As Double = ConvertNumber(ReadNextNumber(a))
+      Dim D_az As Double = ConvertNumber(ReadNextNumber(a))
+      Dim D_alt As Double = ConvertNumber(ReadNextNumber(a))
+      Dim PointStatus As Double = ConvertNumber(ReadNextNumber(a))
+      Dim PierFlip As Double = ConvertNumber(ReadNextNumber(a))
 
       Dim p As New Point : p.T_az = T_az : p.T_alt = T_alt
       ' A pier flag of 0 is the normal side; any other value is the opposite side.
@@ -256,7 +256,6 @@ Public Class Class_DomeMapPoints
     Dim FlagTemp As Boolean = My.Settings.Def_MapPoint_UseMapPoint
     My.Settings.Def_MapPoint_UseMapPoint = False
     If Not (myDome.Global_Telescope Is Nothing) Then
-      Dim ss As Double = myDome.Global_Telescope.Site_Latitude
       For lng = 0 To 360 Step GridAz
         For Lat = 0 To 90 Step GridAlt
           ' t_alt holds the 0..360 loop value and t_az the 0..90 one. add below stores them as TAz
