@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' The Config window's jobs (issue 11): save and load the fields by setting name, restore the
+''' The Config window's jobs: save and load the fields by setting name, restore the
 ''' defaults of a card type, export and import the settings file, the Dome tab buttons (park,
 ''' rotate limits, counters), the log viewer, and the setup wizard opening Config at its field.
 ''' Each test opens Config as the main window does (a new form shown on the UI thread), closes it

@@ -195,7 +195,7 @@ Public Class DomeJobTests
 
 #Region "Dome rotation"
 
-    ' J05: ButtonCW held turns the dome CW until released; the Dome menu CCW item likewise CCW.
+    ' ButtonCW held turns the dome CW until released; the Dome menu CCW item likewise CCW.
     <Fact>
     Public Sub Rotate_CW_Button_And_CCW_Menu_Turn_While_Held()
         Dim Start As Double = DomeSteps.Az()
@@ -217,7 +217,7 @@ Public Class DomeJobTests
         Assert.InRange(DomeSteps.AzDiff(DomeSteps.Az(), Start), -3.0, 3.0)
     End Sub
 
-    ' J06: the Dome Stop button stops a running GoTo and empties the queue.
+    ' The Dome Stop button stops a running GoTo and empties the queue.
     <Fact>
     Public Sub Dome_Stop_Button_Stops_A_GoTo()
         Dim Start As Double = DomeSteps.Az()
@@ -236,7 +236,7 @@ Public Class DomeJobTests
         DomeSteps.WaitIdle()
     End Sub
 
-    ' J07: GoTo button with an absolute azimuth, then a relative "n-" entry.
+    ' GoTo button with an absolute azimuth, then a relative "n-" entry.
     <Fact>
     Public Sub GoTo_Button_Moves_To_Absolute_And_Relative_Azimuth()
         Dim Start As Double = DomeSteps.Az()
@@ -261,7 +261,7 @@ Public Class DomeJobTests
         Assert.False(ProgramFixture.WaitFor(Function() myDome.Slewing, 3), "moved on an entry that is no azimuth")
     End Sub
 
-    ' J07/J10/J11: choosing "Park" or "Home" in the GoTo combo box moves at once.
+    ' Choosing "Park" or "Home" in the GoTo combo box moves at once.
     <Fact>
     Public Sub GoTo_Combo_Park_And_Home_Items_Move_At_Once()
         Dim OldPark As Double = Cfg.Def_DomeParkPosition
@@ -287,7 +287,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J08: encoder GoTo button with a relative value; the value is kept in the settings.
+    ' Encoder GoTo button with a relative value; the value is kept in the settings.
     <Fact>
     Public Sub Encoder_GoTo_Button_Moves_By_Encoder_Counts()
         Dim OldValue As Double = Cfg.Def_GoTo_Encoder_Value
@@ -311,7 +311,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J09: Find Home turns CCW onto the home sensor, then goes exactly to the home azimuth and
+    ' Find Home turns CCW onto the home sensor, then goes exactly to the home azimuth and
     ' zeroes the rotate counter there.
     <Fact>
     Public Sub Find_Home_Button_Turns_CCW_Onto_The_Home_Sensor()
@@ -329,7 +329,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.S_Label_Dome_Counter_Rotate) = "Enc: 0| ", 3), "Enc: 0 shown")
     End Sub
 
-    ' J10: Dome menu Home goes to the home azimuth (direct, on the UI thread).
+    ' Dome menu Home goes to the home azimuth (direct, on the UI thread).
     <Fact>
     Public Sub Home_Menu_Goes_To_Home_Azimuth()
         myDome.MiveViaMainForm.MyDome_GoTo(CStr(Cfg.Def_DomeHomePosition - 9))
@@ -341,7 +341,7 @@ Public Class DomeJobTests
         Assert.True(CBool(Program.Dome.AtHome))
     End Sub
 
-    ' J11: Park button goes to Def_DomeParkPosition; AtPark shows.
+    ' Park button goes to Def_DomeParkPosition; AtPark shows.
     <Fact>
     Public Sub Park_Button_Goes_To_Park_Position()
         Dim OldPark As Double = Cfg.Def_DomeParkPosition
@@ -361,7 +361,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J12: Derotate turns back by the rotate counter, to rotate counter 0.
+    ' Derotate turns back by the rotate counter, to rotate counter 0.
     <Fact>
     Public Sub Derotate_Button_Returns_Rotate_Counter_To_Zero()
         ProgramFixture.OnUi(Sub() Main.CurrentDomeGoToPosition.Text = "7+")
@@ -375,7 +375,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.S_Label_Dome_Counter_Rotate) = "Enc: 0| ", 3))
     End Sub
 
-    ' J13: a rotation slower than Def_RotateMinDelta per Def_Rotate_TimeCheck stops the dome with
+    ' A rotation slower than Def_RotateMinDelta per Def_Rotate_TimeCheck stops the dome with
     ' error 1000.
     <Fact>
     Public Sub Too_Slow_Rotation_Stops_The_Dome_With_Error_1000()
@@ -404,7 +404,7 @@ Public Class DomeJobTests
 
 #Region "Follow modes and protection"
 
-    ' J15: Sky Sync button switches sky tracking on and off.
+    ' Sky Sync button switches sky tracking on and off.
     <Fact>
     Public Sub Sky_Sync_Button_Switches_Sky_Tracking()
         DomeSteps.Click(Main.ButtonSkyTrack)
@@ -416,7 +416,7 @@ Public Class DomeJobTests
         Assert.False(myDome.Slewing)
     End Sub
 
-    ' J16: Wind Sync button switches wind following on and off.
+    ' Wind Sync button switches wind following on and off.
     <Fact>
     Public Sub Wind_Sync_Button_Switches_Wind_Following()
         DomeSteps.Click(Main.ButtonWindSync)
@@ -427,7 +427,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.ButtonWindSync) = "Wind Sync OFF", 3))
     End Sub
 
-    ' J17: Weather Protect button switches the protection flag on the card on and off.
+    ' Weather Protect button switches the protection flag on the card on and off.
     <Fact>
     Public Sub Weather_Protect_Button_Switches_Protection()
         DomeSteps.Click(Main.Button_Weather_Protect)
@@ -445,7 +445,7 @@ Public Class DomeJobTests
 
 #Region "Shutters"
 
-    ' J18: shutter 1 opened by its On button and closed from the Shutter menu; the
+    ' Shutter 1 opened by its On button and closed from the Shutter menu; the
     ' shutter_1_open/close Action strings then open and close it all the way.
     <Fact>
     Public Sub Shutter_1_Button_Menu_And_Action_Open_And_Close_Shutter_1()
@@ -469,7 +469,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.ShutterState(1) = TShutterState.ShutterIsClose, 10), "Action shutter_1_close")
     End Sub
 
-    ' J19: shutter 2 opened and closed by a script run from the Scripts tab (the shutter 2
+    ' Shutter 2 opened and closed by a script run from the Scripts tab (the shutter 2
     ' buttons stay disabled unless Def_Use_Two_Shutters is set at start).
     <Fact>
     Public Sub Shutter_2_Script_Opens_And_Closes_Shutter_2()
@@ -500,7 +500,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J20: the shutter Stop button stops shutter 1 part-way; the Shutter menu Stop likewise.
+    ' The shutter Stop button stops shutter 1 part-way; the Shutter menu Stop likewise.
     <Fact>
     Public Sub Shutter_Stop_Button_And_Menu_Stop_Shutter_1_Part_Way()
         DomeSteps.Short_Shutter_Travel()
@@ -522,7 +522,7 @@ Public Class DomeJobTests
         Assert.InRange(myDome.card.Shutter_1_Degrees_Position, 1.0, Angle - 1)
     End Sub
 
-    ' J21: the all-shutter buttons open and close both shutters in the configured order.
+    ' The all-shutter buttons open and close both shutters in the configured order.
     <Fact>
     Public Sub All_Shutter_Buttons_Open_And_Close_Both_Shutters()
         DomeSteps.Short_Shutter_Travel()
@@ -559,7 +559,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J22: the angle GoTo button opens shutter 1 to the typed angle and stops there.
+    ' The angle GoTo button opens shutter 1 to the typed angle and stops there.
     <Fact>
     Public Sub Shutter_Angle_GoTo_Button_Stops_Shutter_1_At_The_Angle()
         DomeSteps.Short_Shutter_Travel()
@@ -572,7 +572,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.Label_Shutter_1_Position_In_Degree).StartsWith("7"), 3))
     End Sub
 
-    ' J23: the counter reset buttons set the shutter counters to 0 with maximum 1.
+    ' The counter reset buttons set the shutter counters to 0 with maximum 1.
     <Fact>
     Public Sub Shutter_Counter_Reset_Buttons_Zero_The_Counters()
         Dim Max1 As Long = myDome.card.Shutter_1_Counter_MaxValue
@@ -590,7 +590,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J24: a shutter link weaker than Def_Shutter_Link_Minimal_Value makes the supervision switch
+    ' A shutter link weaker than Def_Shutter_Link_Minimal_Value makes the supervision switch
     ' REL_1 on (card cold restart).
     <Fact>
     Public Sub Weak_Shutter_Link_Switches_Rel_1_On()
@@ -608,7 +608,7 @@ Public Class DomeJobTests
         DomeSteps.WaitIdle()
     End Sub
 
-    ' J25: with the rain-sensor close enabled, rain on the card closes an open shutter.
+    ' With the rain-sensor close enabled, rain on the card closes an open shutter.
     <Fact>
     Public Sub Rain_Input_Closes_An_Open_Shutter()
         DomeSteps.Short_Shutter_Travel()
@@ -641,7 +641,7 @@ Public Class DomeJobTests
 
 #Region "Relays and card"
 
-    ' J26: a relay check box, a relay icon and a REL button each switch one relay.
+    ' A relay check box, a relay icon and a REL button each switch one relay.
     <Fact>
     Public Sub Relay_Checkbox_Icon_And_Rel_Button_Switch_One_Relay_Each()
         DomeSteps.ClickControl(Main.Relay_Light)
@@ -660,7 +660,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() myDome.card.LightOnOff = CheckState.Unchecked And myDome.card.FanOnOff = CheckState.Unchecked And myDome.card.REL2_OnOff = CheckState.Unchecked, 5))
     End Sub
 
-    ' J27: the On/Off All button switches scope, CCD, fan, light and REL2-4 together.
+    ' The On/Off All button switches scope, CCD, fan, light and REL2-4 together.
     <Fact>
     Public Sub On_Off_All_Button_Switches_The_Main_Relays()
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.ButtonOnOff_All) = "ON All", 3))
@@ -677,7 +677,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.ButtonOnOff_All) = "ON All", 3))
     End Sub
 
-    ' J28: the Power button switches relays off, puts the card on standby, and back on.
+    ' The Power button switches relays off, puts the card on standby, and back on.
     <Fact>
     Public Sub Power_Button_Puts_The_Card_On_Standby_And_Back()
         myDome.card.LightOnOff = CheckState.Checked
@@ -696,7 +696,7 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.LabelCurrentDomePosition) = Astro32.FmtSexa(DomeSteps.Az(), False), 3))
     End Sub
 
-    ' J29: the Reconnect button opens a new card object for the same board; the dome keeps its
+    ' The Reconnect button opens a new card object for the same board; the dome keeps its
     ' position, not the counter saved in the settings (read at the first open only).
     <Fact>
     Public Sub Reconnect_Button_Reopens_The_Card()
@@ -714,7 +714,7 @@ Public Class DomeJobTests
         Assert.True(CBool(Program.Dome.Connected))
     End Sub
 
-    ' J58: Restore Default's card loop time of 1 ms: the worker reads the card as often as the
+    ' Restore Default's card loop time of 1 ms: the worker reads the card as often as the
     ' wait lets it, and the window keeps up: a GoTo runs and shows its position, a call on the
     ' window's thread is answered at once.
     <Fact>
@@ -737,7 +737,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J30: the delta thermostat switches its relay after the next internal sensor read.
+    ' The delta thermostat switches its relay after the next internal sensor read.
     <Fact>
     Public Sub Delta_Thermostat_Switches_Its_Relay()
         Dim Old As Object() = {Cfg.Def_Thermometers_Name_1, Cfg.Def_Thermometers_Name_2, Cfg.Def_Thermometers_RelayName_1, Cfg.Def_Thermometers_RelayName_2, Cfg.Def_Thermometers_Delta_Temp, Cfg.Def_Internal_Sensors_Read_Interval}
@@ -766,7 +766,7 @@ Public Class DomeJobTests
 
 #Region "ASCOM Dome and Switch"
 
-    ' J69: connect, identity and capabilities of the Dome made by ProgId.
+    ' Connect, identity and capabilities of the Dome made by ProgId.
     <Fact>
     Public Sub Ascom_Dome_Connects_And_Tells_Its_Identity_And_Capabilities()
         Dim Dome As Object = CreateObject("ASCOM.SolraVex.DomeLS")
@@ -785,7 +785,7 @@ Public Class DomeJobTests
         Assert.False(CBool(Dome.Connected))
     End Sub
 
-    ' J70: SlewToAzimuth moves the dome and returns when it stands; SyncToAzimuth moves it too.
+    ' SlewToAzimuth moves the dome and returns when it stands; SyncToAzimuth moves it too.
     <Fact>
     Public Sub Ascom_SlewToAzimuth_And_SyncToAzimuth_Move_The_Dome()
         Dim Start As Double = CDbl(Program.Dome.Azimuth)
@@ -798,7 +798,7 @@ Public Class DomeJobTests
         Assert.InRange(DomeSteps.AzDiff(CDbl(Program.Dome.Azimuth), Start), 0.0, 1.0)
     End Sub
 
-    ' J70: AbortSlew stops an asynchronous slew; Slaved = False leaves scope sync off.
+    ' AbortSlew stops an asynchronous slew; Slaved = False leaves scope sync off.
     <Fact>
     Public Sub Ascom_AbortSlew_Stops_An_Async_Slew_And_Slaved_Off_Stops_Scope_Sync()
         Dim Start As Double = CDbl(Program.Dome.Azimuth)
@@ -834,7 +834,7 @@ Public Class DomeJobTests
         DomeSteps.WaitIdle()
     End Sub
 
-    ' J71: OpenShutter, SlewToAltitude and CloseShutter with their states.
+    ' OpenShutter, SlewToAltitude and CloseShutter with their states.
     <Fact>
     Public Sub Ascom_Shutter_Open_Altitude_And_Close()
         DomeSteps.Short_Shutter_Travel()
@@ -857,7 +857,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J72: SetPark stores the azimuth as park position; Park returns there.
+    ' SetPark stores the azimuth as park position; Park returns there.
     <Fact>
     Public Sub Ascom_SetPark_And_Park()
         Dim OldPark As Double = Cfg.Def_DomeParkPosition
@@ -878,7 +878,7 @@ Public Class DomeJobTests
         End Try
     End Sub
 
-    ' J72: FindHome goes to the home azimuth.
+    ' FindHome goes to the home azimuth.
     <Fact>
     Public Sub Ascom_FindHome_Goes_To_Home_Azimuth()
         Program.Dome.SlewToAzimuth(Math.Round(myDome.Mod360(Cfg.Def_DomeHomePosition + 6), 2))
@@ -888,7 +888,7 @@ Public Class DomeJobTests
         Assert.InRange(DomeSteps.AzDiff(CDbl(Program.Dome.Azimuth), Cfg.Def_DomeHomePosition), 0.0, 0.2)
     End Sub
 
-    ' J73: Action, CommandBlind, CommandBool and CommandString reach the command processor.
+    ' Action, CommandBlind, CommandBool and CommandString reach the command processor.
     <Fact>
     Public Sub Ascom_Action_And_Command_Strings()
         Dim Start As Double = DomeSteps.Az()
@@ -917,7 +917,7 @@ Public Class DomeJobTests
         DomeSteps.WaitIdle()
     End Sub
 
-    ' J75: the Switch made by ProgId reads and writes the 14 relays and their names.
+    ' The Switch made by ProgId reads and writes the 14 relays and their names.
     <Fact>
     Public Sub Ascom_Switch_Reads_And_Writes_Relays()
         Dim Sw As Object = CreateObject("ASCOM.SolraVex.DomeLS.Switch")

@@ -6,7 +6,7 @@ Imports ASCOM.DeviceInterface
 Imports TelescopeSimulator
 
 ''' <summary>
-''' Telescopes (issue 8): every telescope type connects through Class_Telescope and reads the one
+''' Telescopes: every telescope type connects through Class_Telescope and reads the one
 ''' simulated mount of the stand-ins (ASCOM driver, TheSky6 and TheSkyX objects, the Cartes du Ciel
 ''' server started here, a status file written here); the main window's telescope buttons, a
 ''' scripted GoTo and Scope Sync turning the dome to the mount. Connects and disconnects go through

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Net
 
 ''' <summary>
-''' Weather sources (issue 10): every station, cloud-sensor and SQM type reads a small sample in its
+''' Weather sources: every station, cloud-sensor and SQM type reads a small sample in its
 ''' program's format (tests/WeatherData) and the Weather tab shows it; the good/bad rules; weather
 ''' protection closes an open shutter. The readers run in the program's own display pass, which
 ''' reads the weather each pass while RefreshInterval is 0.
@@ -151,7 +151,7 @@ Public Class WeatherTests
 #Region "Job: the Weather tab and weather protection"
 
     ''' <summary>
-    ''' J42-J44 + J17: with the program's own Weather object (made at start with no station, type
+    ''' With the program's own Weather object (made at start with no station, type
     ''' "None"), choosing a station type and writing its file shows the values on the Weather tab and
     ''' "Good Weather"; rain in the file turns it to "Bad Weather" (dark red) and, with weather
     ''' protection on, the opening shutter of the simulated card closes again and may not open.
@@ -198,7 +198,7 @@ Public Class WeatherTests
         End Try
     End Sub
 
-    ''' <summary>J42: entering the Weather tab downloads the all-sky image from the camera address.</summary>
+    ''' <summary>Entering the Weather tab downloads the all-sky image from the camera address.</summary>
     <Fact>
     Public Sub Weather_Tab_Downloads_The_AllSky_Image_And_Sirene_Data_From_A_Server()
         Dim served As String = Path.Combine(Folder, "www")
