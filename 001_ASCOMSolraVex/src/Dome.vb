@@ -230,7 +230,6 @@ Public Class Dome
             ' naming the command. The original exception is not attached.
             Throw New ArgumentOutOfRangeException("CommandBlind", Command, "")
         End Try
-        '#590
     End Sub
 
     ''' <summary>
@@ -254,7 +253,6 @@ Public Class Dome
         Catch ex As Exception
             Throw New ArgumentOutOfRangeException("CommandBool", Command, "")
         End Try
-        '#590
     End Function
 
     ''' <summary>
@@ -281,7 +279,6 @@ Public Class Dome
             Throw New ArgumentOutOfRangeException("CommandString", Command, "")
         End Try
         Return myReturnString
-        '#590
     End Function
 
     ''' <summary>
@@ -473,7 +470,7 @@ Public Class Dome
         ' application must start the driver again.
         MsgBox("Setup has ended, this execution of the driver will finish." & Environment.NewLine & Environment.NewLine & "Please restart your application.")
 
-        ' #616 -- kill the server
+        ' kill the server
         LocalServer.ASCOM.SolraVex.Server.KillServer()
     End Sub
 
