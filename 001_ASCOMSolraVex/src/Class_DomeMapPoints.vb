@@ -11,8 +11,8 @@ Public Class Class_DomeMapPoints
   Public MapPoints As New List(Of Point)
   Public T1, T2, T3 As Point
   ''' <summary>
-  ''' These counters start at -1; Load resets them to 0, and MapPointInitMesh skips any negative
-  ''' count.
+  ''' These counters start at -1; Load and the Generate functions reset them to 0, and
+  ''' MapPointInitMesh skips any negative count.
   ''' </summary>
   Dim m_NumberOfPoints_Normal As Int64 = -1
   Dim m_NumberOfPoints_Oposite As Int64 = -1
