@@ -375,6 +375,18 @@ Public Class DomeJobTests
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.S_Label_Dome_Counter_Rotate) = "Enc: 0| ", 3))
     End Sub
 
+    ' Calibrate Inertia (ASCOM action) turns the dome step by step at a compare precision of 50;
+    ' Dome Stop ends it, with the precision back at its setting.
+    <Fact>
+    Public Sub Inertia_Calibration_Stopped_By_Dome_Stop()
+        Program.Dome.Action("Calibrate_Dome_Inertia", "")
+        Assert.True(ProgramFixture.WaitFor(Function() myDome.DomeAction = TAction.Dome_Calibrate_Motor_Inertia, 90), "no calibration step")
+        Assert.Equal(50, myDome.DomePositionComparePrecision)
+        DomeSteps.Click(Main.ButtonDomeStop)
+        Assert.True(ProgramFixture.WaitFor(Function() myDome.DomePositionComparePrecision = Cfg.Def_Precision, 60), "precision left at 50")
+        DomeSteps.WaitIdle()
+    End Sub
+
     ' A rotation slower than Def_RotateMinDelta per Def_Rotate_TimeCheck stops the dome with
     ' error 1000.
     <Fact>

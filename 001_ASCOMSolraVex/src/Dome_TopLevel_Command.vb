@@ -981,7 +981,7 @@ Module Dome_TopLevel_Command
             ' value is restored at the end.
             myDome.DomePositionComparePrecision = 50
 
-            If Not MiveViaUSB_cardExists_Top(myDome.card) Then Exit Sub
+            If Not MiveViaUSB_cardExists_Top(myDome.card) Then myDome.DomePositionComparePrecision = tmpDomePositionComparePrecision : Exit Sub
             Disable_Sync_Modes_Top()
             myDome.waitForHomeSensor = 0
             myDome.SaveStartMovePosition()
@@ -1093,12 +1093,12 @@ Module Dome_TopLevel_Command
                     Wait_For_Dome_Stop()
                     Pause_Soft(1000)
                     DomeRotate_Values_Current = 0
-                    If (myDome.Mode = TAction.DomeStop) Then Exit Sub
+                    If (myDome.Mode = TAction.DomeStop) Then myDome.DomePositionComparePrecision = TmpPosComp : Exit Sub
                 End If
             End If
             ' A stop request ends the calibration before the table is saved, so the file keeps its
-            ' previous contents.
-            If (myDome.Mode = TAction.DomeStop) Then Exit Sub
+            ' previous contents; the compare precision goes back to its value from before.
+            If (myDome.Mode = TAction.DomeStop) Then myDome.DomePositionComparePrecision = TmpPosComp : Exit Sub
         Next
 
         Pause_Soft(2000)
