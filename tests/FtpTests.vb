@@ -122,6 +122,12 @@ Public Class FtpTests
                         "fan relay not switched on by the command file")
             Assert.Null(ServerFile(name))
             Assert.False(File.Exists(ASCOM.SolraVex.My.MySettings.Default.Def_Ftp_Server_Command_FileName))
+            ' The delete routine removes the server file its ftp URI names.
+            Using c As FtpClient = Client()
+                c.UploadBytes(Encoding.ASCII.GetBytes("x"), ServerDir & "/old.txt")
+            End Using
+            Dome_TopLevel_Command.Ftp_Delete_FileFromServer(New Uri("ftp://127.0.0.1" & ServerDir & "/old.txt"), "solravex", "solravex")
+            Assert.Null(ServerFile("old.txt"))
         Finally
             SetSettings(old)
             Program.Dome.CommandString("Rel_Fan_Off")

@@ -2566,7 +2566,7 @@ Module Dome_TopLevel_Command
 
                 End Try
                 Try
-                    ftpFTP.DeleteFile(serverUri.ToString)
+                    ftpFTP.DeleteFile(serverUri.LocalPath)
                 Catch ex As Exception
 
                 End Try
@@ -2680,12 +2680,12 @@ Module Dome_TopLevel_Command
         If serverUri.Scheme = Uri.UriSchemeFtp Then
             Try
                 Dim ftpFTP As New FTPConnection() With {
-                    .ServerAddress = serverUri.ToString(),
+                    .ServerAddress = serverUri.DnsSafeHost,
                     .UserName = username,
                     .Password = password
                 }
                 ftpFTP.Connect()
-                ftpFTP.DeleteFile(serverUri.ToString)
+                ftpFTP.DeleteFile(serverUri.LocalPath)
                 ftpFTP.Close()
             Catch ex As Exception
 
