@@ -257,11 +257,12 @@ Partial Public Class MiveViaMain
         Dim GraphicColorG As Byte = GraphicColor.G
         Dim GraphicColorB As Byte = GraphicColor.B
         Dim GraphicColorA As Byte = GraphicColor.A
-        Dim currentSignalStrangth As Integer = myDome.card.Multimeter_LinkStrength_Get
+        ' With no card there is no link: -1 draws no bars.
+        Dim currentSignalStrangth As Integer = -1
+        If myDome.card IsNot Nothing Then currentSignalStrangth = myDome.card.Multimeter_LinkStrength_Get
 
-        ' Color.FromArgb requires the strength to lie in 0–255 and throws ArgumentException
-        ' otherwise.
-        GraphicColor = Color.FromArgb(currentSignalStrangth, GraphicColorR, GraphicColorG, GraphicColorB)
+        ' Color.FromArgb takes an alpha of 0–255 only, so the strength is held to that range.
+        GraphicColor = Color.FromArgb(Math.Max(0, Math.Min(255, currentSignalStrangth)), GraphicColorR, GraphicColorG, GraphicColorB)
 
         Dim midSignalPen As New Pen(Color.FromArgb(40, GraphicColorR, GraphicColorG, GraphicColorB), 2)
         Dim midSignal_up_Pen As New Pen(Color.FromArgb(60, GraphicColorR, GraphicColorG, GraphicColorB), 2)
@@ -359,11 +360,11 @@ Partial Public Class MiveViaMain
 
                         Case CardIo.TDomeState.DomeRotateCW
 
-                            g.DrawImage(My.Resources.dome_CCW_shutter_Close, 0, 0)
+                            g.DrawImage(My.Resources.dome_CW_shutter_Close, 0, 0)
 
                         Case CardIo.TDomeState.DomeRotateCCW
 
-                            g.DrawImage(My.Resources.dome_CW_shutter_Close, 0, 0)
+                            g.DrawImage(My.Resources.dome_CCW_shutter_Close, 0, 0)
 
                         Case Else
 
