@@ -479,6 +479,22 @@ Public Class DomeJobTests
         DomeSteps.WaitIdle()
         Program.Dome.Action("shutter_1_close", "")
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.ShutterState(1) = TShutterState.ShutterIsClose, 10), "Action shutter_1_close")
+        ' A close refused for a weak shutter link (error 5500) leaves the ASCOM close working.
+        DomeSteps.WaitIdle()
+        Program.Dome.Action("shutter_1_open", "")
+        Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.ShutterState(1) = TShutterState.ShutterIsOpen, 10), "reopen")
+        DomeSteps.WaitIdle()
+        Dim OldMin As Integer = Cfg.Def_Shutter_Link_Minimal_Value
+        Try
+            Cfg.Def_Shutter_Link_Minimal_Value = 101
+            Program.Dome.Action("shutter_1_close", "")
+            DomeSteps.WaitIdle(30)
+        Finally
+            Cfg.Def_Shutter_Link_Minimal_Value = OldMin
+        End Try
+        Assert.Equal(TShutterState.ShutterIsOpen, DomeSteps.ShutterState(1))
+        Program.Dome.CloseShutter()
+        Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.ShutterState(1) = TShutterState.ShutterIsClose, 10), "ASCOM close after the refused one")
     End Sub
 
     ' Shutter 2 opened and closed by a script run from the Scripts tab (the shutter 2

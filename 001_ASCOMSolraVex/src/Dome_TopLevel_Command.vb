@@ -1481,7 +1481,7 @@ Module Dome_TopLevel_Command
 
         If (myDome.DriverError.ErrorNum = 5500) Then
             myDome.DriverError.ErrorNum = 0
-            st_Ascom_Shutter_Open_InProgress = False
+            st_Ascom_Shutter_Close_InProgress = False
             Exit Sub
         End If
 
