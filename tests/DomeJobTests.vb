@@ -598,6 +598,11 @@ Public Class DomeJobTests
         Assert.Equal(TShutterState.ShutterStop, DomeSteps.ShutterState(1))
         Assert.InRange(myDome.card.Shutter_1_Degrees_Position, 69.0, 73.0)
         Assert.True(ProgramFixture.WaitFor(Function() DomeSteps.UiText(Main.Label_Shutter_1_Position_In_Degree).StartsWith("7"), 3))
+        ' An angle past the shutter's 99° end opens it fully and ends there.
+        ProgramFixture.OnUi(Sub() Main.Shutter_1_Angle_GoTo.Text = "100")
+        DomeSteps.Click(Main.Button_Shutter_1_Angle_GoTo)
+        DomeSteps.WaitIdle(15)
+        Assert.Equal(TShutterState.ShutterIsOpen, DomeSteps.ShutterState(1))
     End Sub
 
     ' The counter reset buttons set the shutter counters to 0 with maximum 1.

@@ -1697,11 +1697,12 @@ Module Dome_TopLevel_Command
             FindHome_And_Wait_For_Shutter_Link()
             Shutter_Open(Shutter_Selector)
             Wait_For_Shutter_State(Shutter_Selector, TShutterState.ShutterIsOpening, TShutterState.ShutterIsOpen, TShutterState.ShutterIsOpening)
-            ' Polls the angle with no pause until it reaches the target or the shutter state reads
-            ' 0. The shutter is then stopped there.
+            ' Polls the angle with no pause until it reaches the target, the shutter state reads
+            ' 0 or the shutter stands at its end (a target past it). At the target the shutter is
+            ' then stopped there.
             While Not (CurrentShutterAngle >= GoTo_ShutterAngle)
                 CurrentShutterAngle = GetCurrentShutterAngle(Shutter_Selector)
-                If (Get_Shutter_State(Shutter_Selector) = 0) Then
+                If (Get_Shutter_State(Shutter_Selector) = 0) Or (Get_Shutter_State(Shutter_Selector) = TShutterState.ShutterIsOpen) Then
                     st_Ascom_Shutter_SlewToAlt_InProgress = False
                     Exit Sub
                 End If
@@ -1713,7 +1714,7 @@ Module Dome_TopLevel_Command
             Wait_For_Shutter_State(Shutter_Selector, TShutterState.ShutterIsClosing, TShutterState.ShutterIsClose, TShutterState.ShutterIsClose)
             While Not (CurrentShutterAngle <= GoTo_ShutterAngle)
                 CurrentShutterAngle = GetCurrentShutterAngle(Shutter_Selector)
-                If (Get_Shutter_State(Shutter_Selector) = 0) Then
+                If (Get_Shutter_State(Shutter_Selector) = 0) Or (Get_Shutter_State(Shutter_Selector) = TShutterState.ShutterIsClose) Then
                     st_Ascom_Shutter_SlewToAlt_InProgress = False
                     Exit Sub
                 End If
