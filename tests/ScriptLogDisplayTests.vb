@@ -73,6 +73,10 @@ Public Class ScriptLogDisplayTests
             ProgramFixture.OnUi(Sub() lines = Main.ScriptRichTextBox.Lines)
             Assert.Equal("RELAY LIGHT ON", lines(0).Trim())
             Assert.Equal("GOTO 20", lines(1).Trim())
+            ' Load again appends the script once more, not the earlier loads with it.
+            Click(Main.ButtonScript_Load)
+            ProgramFixture.OnUi(Sub() lines = Main.ScriptRichTextBox.Lines)
+            Assert.Equal(4, lines.Count(Function(l) l.Trim() <> ""))
         Finally
             File.Delete(ScriptFile(name))
         End Try

@@ -586,7 +586,8 @@ Partial Public Class MiveViaMain
     Private Sub ButtonScript_Load_Click(sender As System.Object, e As System.EventArgs) Handles ButtonScript_Load.Click
 
         ' Appends to the editor text without clearing it first. It uses the shared Script
-        ' object, which Save also uses.
+        ' object, which Save also uses; its lines from an earlier load are dropped first.
+        Script.m_Script.Clear()
         Script.ScriptLoad(ScriptName.Text, Script)
 
         For Each scr_line As DomeScriptProcesor.TScriptLine In Script.m_Script
