@@ -3,7 +3,8 @@ Imports System.Threading
 
 ''' <summary>
 ''' Starts the program once for all tests as an ASCOM client does: the ASCOM profile gets the
-''' settings of the run (simulator card, files in a folder of the tests), then the Dome is made by
+''' settings of the run (simulator card, files in a folder of the tests, today's day number for the
+''' daily scripts, as after a restart on the same day), then the Dome is made by
 ''' its ProgId, which starts the main window (local-server activation) and waits for its Load.
 ''' </summary>
 Public Class ProgramFixture
@@ -23,7 +24,8 @@ Public Class ProgramFixture
                 {"Def_MapPoint_FileName", F("MapPoints.txt")}, {"Def_Script_Directory", F("Scripts")},
                 {"Def_Load_Save_Config_ToFile", F("MiveVia_Config.ini")}, {"Def_TelescopeStatusFileName", F("CurrentTelescopeStatus.txt")},
                 {"Def_Ftp_Server_Command_FileName", F("FtpCommands.txt")}, {"Def_Ftp_Server_HTML_Template_FileName", F("Template_Observatory_Page.html")},
-                {"Def_Ftp_Server_Current_Dome_Status_FileName", F("CurrentDomeStatus.txt")}, {"Def_Ftp_Server_MaximDL_Photo_FileName", F("LastMaximDlPhoto.jpg")}}
+                {"Def_Ftp_Server_Current_Dome_Status_FileName", F("CurrentDomeStatus.txt")}, {"Def_Ftp_Server_MaximDL_Photo_FileName", F("LastMaximDlPhoto.jpg")},
+                {"Def_Daily_Start_Script_OldDayNumber", CStr(Now.DayOfYear)}}
             p.WriteValue("ASCOM.SolraVex.DomeLS", kv.Key, kv.Value)
         Next
         Dome = CreateObject("ASCOM.SolraVex.DomeLS")

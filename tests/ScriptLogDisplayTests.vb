@@ -147,9 +147,19 @@ Public Class ScriptLogDisplayTests
             s.Def_Daily_Activate_Daily_Scripts = True
             Assert.True(ProgramFixture.WaitFor(Function() Relay(CardIo.TOutRole.CCDOnOff) = CheckState.Checked, 30))
             Assert.True(s.Def_Daily_Start_Script_Was_Rised)
+            ' Started on the day the profile names, the finish time is still the Sun's set plus
+            ' the offset: with the current time as offset it is not due yet.
+            File.WriteAllText(ScriptFile("Daily_Finish"), "RELAY FAN ON" & vbCrLf)
+            s.Def_Daily_Object_Selector = "Sun"
+            s.Def_Daily_Finish_On_Object_Set_Offset = Format(Now, "HH:mm")
+            s.Def_Daily_Finish_On_Object_Set = True
+            Threading.Thread.Sleep(4000)
+            Assert.False(s.Def_Daily_Finish_Script_Was_Rised)
+            Assert.Equal(CheckState.Unchecked, Relay(CardIo.TOutRole.FanOnOff))
         Finally
             s.Def_Daily_Activate_Daily_Scripts = False
             File.Delete(ScriptFile("Daily_Start"))
+            File.Delete(ScriptFile("Daily_Finish"))
             ProgramFixture.WaitFor(Function() myDome.DomeAction_List.Count = 0, 10)
             For Each n In saved.Keys
                 s(n) = saved(n)

@@ -2727,9 +2727,8 @@ Module Dome_TopLevel_Command
 
         'New Day - Prepare start ad stop time
         If (Old_Day_Number <> Now.DayOfYear) Then
-            ' A new day is detected by day of year, and only then is Planet recomputed. After a
-            ' restart on the same day Planet keeps its zero defaults, so object-based times are
-            ' just their offsets.
+            ' A new day is detected by day of year, and only then are the flags reset. After a
+            ' restart on the same day Planet is computed below instead.
             Old_Day_Number = Now.DayOfYear
             My.Settings.Def_Daily_Start_Script_OldDayNumber = Old_Day_Number
             Planet = Get_Planet(My.Settings.Def_Daily_Object_Selector)
@@ -2739,6 +2738,7 @@ Module Dome_TopLevel_Command
             My.Settings.Reload()
             myDome.Config_Read_Write_to_Registry(myDome.DomeProfile, myDome.csDriverID, myDome.csDriverDescription, myDome.TReadWriteSelector.selSave)
         End If
+        If Planet.Name Is Nothing Then Planet = Get_Planet(My.Settings.Def_Daily_Object_Selector) : Calculate_Current_Sun_Moon_Position(Planet, Current_Time)
 
         Dim Start_Object_Rise_Time As Double = 0
         Dim Finish_Object_Set_Time As Double = 0
