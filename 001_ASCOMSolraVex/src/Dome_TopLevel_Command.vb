@@ -31,10 +31,9 @@ Module Dome_TopLevel_Command
     Public Dome_Inertia_Table_MaxSteps As Long = My.Settings.Def_Dome_Inertia_Calibration_Steps
     Public Dome_Inertia_Table_FileName As String = "MiveVia_DomeInertia_Table.txt"
     ''' <summary>
-    ''' The array gets its length once, when the module initialises, from
-    ''' Def_Dome_Inertia_Calibration_Steps. Reassigning Dome_Inertia_Table_MaxSteps later does not
-    ''' resize it, so that value must not exceed the length when the table is filled, saved or
-    ''' loaded. A setting of 100 gives indices 0 to 99.
+    ''' The array gets its length when the module initialises, from
+    ''' Def_Dome_Inertia_Calibration_Steps, and again when a calibration takes that setting into
+    ''' Dome_Inertia_Table_MaxSteps. A setting of 100 gives indices 0 to 99.
     ''' </summary>
     Public Dome_Inertia_Table(Dome_Inertia_Table_MaxSteps - 1) As Long
     Public Dome_Inertia_Table_Exists As Boolean = False
@@ -1057,6 +1056,7 @@ Module Dome_TopLevel_Command
         myDome_Derotate_Top()
 
         Dome_Inertia_Table_MaxSteps = My.Settings.Def_Dome_Inertia_Calibration_Steps
+        ReDim Preserve Dome_Inertia_Table(CInt(Dome_Inertia_Table_MaxSteps) - 1)
         Dome_Inertia_Table_Exists = False
         Dome_Inertia_Current_Step = 0
 
